@@ -498,7 +498,7 @@ Public Class MOSSSyncClass
 
         Try
             Dim FileName As String = Path.Combine(DestDir, SPF.Name)
-            If ClassSetting.OnlyFileTypes AndAlso ClassSetting.FileTypes.Contains(System.IO.Path.GetFileNameWithoutExtension(SPF.Name).ToLower) = False Then
+            If ClassSetting.OnlyFileTypes AndAlso ClassSetting.FileTypes.Contains(System.IO.Path.GetExtension(SPF.Name).ToLower) = False Then
                 RaiseEvent Status_Update(Me, "File type not matched: " & SPF.ServerRelativeUrl)
                 Exit Sub
             End If
@@ -954,7 +954,7 @@ Public Class MOSSSyncClass
                     RaiseEvent Status_Update(Me, "File exceeds size limit")
                 ElseIf (ClassSetting.DateRange AndAlso (ModifiedTime < ClassSetting.ModifiedStartDate Or ModifiedTime > ClassSetting.ModifiedEndDate)) Then
                     RaiseEvent Status_Update(Me, "File outside of date range")
-                ElseIf ClassSetting.OnlyFileTypes AndAlso ClassSetting.FileTypes.Contains(System.IO.Path.GetExtension(FileName)) = False Then
+                ElseIf ClassSetting.OnlyFileTypes AndAlso ClassSetting.FileTypes.Contains(System.IO.Path.GetExtension(FileName).ToLower) = False Then
                     RaiseEvent Status_Update(Me, "File type not matched")
                 Else
                     ' With OverwriteIfDifferent, only the modified times are compared here, both

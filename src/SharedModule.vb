@@ -353,4 +353,59 @@ Module SharedModule
         End If
         About.ShowDialog()
     End Sub
+
+    ''' <summary>
+    ''' Maps each field of a content type, by Title, to a table whose "Choices" lists what the field
+    ''' offers: a Choice or MultiChoice field's choices, a User field's users of the web and a Lookup
+    ''' field's values of the looked-up column. Other fields get an empty list.
+    ''' </summary>
+    Public Function BuildContentTypeFieldsHash(ByVal ContentType As Microsoft.SharePoint.SPContentType) As Hashtable
+        Dim FieldsHash As New Hashtable
+        For Each Field As Microsoft.SharePoint.SPField In ContentType.Fields
+            Dim Choices As New ArrayList
+            Try
+                Select Case Field.Type
+                    Case Microsoft.SharePoint.SPFieldType.Choice, Microsoft.SharePoint.SPFieldType.MultiChoice
+                        For Each Choice As String In CType(Field, Microsoft.SharePoint.SPFieldMultiChoice).Choices
+                            Choices.Add(Choice)
+                        Next
+                    Case Microsoft.SharePoint.SPFieldType.User
+                        For Each User As Microsoft.SharePoint.SPUser In ContentType.ParentWeb.Users
+                            Choices.Add(User.LoginName)
+                        Next
+                    Case Microsoft.SharePoint.SPFieldType.Lookup
+                        Dim Lookup As Microsoft.SharePoint.SPFieldLookup = CType(Field, Microsoft.SharePoint.SPFieldLookup)
+                        For Each Item As Microsoft.SharePoint.SPListItem In ContentType.ParentWeb.Lists(New Guid(Lookup.LookupList)).Items
+                            Choices.Add(CStr(Item(Lookup.LookupField)))
+                        Next
+                End Select
+            Catch ex As Exception
+            End Try
+            Dim Details As New Hashtable
+            Details.Add("Choices", Choices)
+            FieldsHash(Field.Title) = Details
+        Next
+        Return FieldsHash
+    End Function
+
+    ''' <summary>
+    ''' Sets the content type named under "ContentType" and every other field of the table, keyed by
+    ''' internal name, then saves the item. Several values (an ArrayList) are stored as ";#a;#b;#".
+    ''' A field the item does not have is skipped.
+    ''' </summary>
+    Public Sub UpdateMetaData(ByVal Item As Microsoft.SharePoint.SPListItem, ByVal Properties As Hashtable)
+        For Each Key As String In Properties.Keys
+            Try
+                If Key = "ContentType" Then
+                    Item("ContentTypeId") = Item.ParentList.ContentTypes(CStr(Properties(Key))).Id
+                ElseIf TypeOf Properties(Key) Is ArrayList Then
+                    Item(Key) = ";#" & String.Join(";#", CType(CType(Properties(Key), ArrayList).ToArray(GetType(String)), String())) & ";#"
+                Else
+                    Item(Key) = Properties(Key)
+                End If
+            Catch ex As Exception
+            End Try
+        Next
+        Item.Update()
+    End Sub
 End Module

@@ -137,13 +137,22 @@ Public Class IconAPIClass
         ' The first request for an extension calls the shell. Later requests return the stored
         ' instance.
         If Not IconCache.ContainsKey(ext) Then
-            IconCache.Add(ext, IconAPIClass.ExtractIcon.GetIconByExt(ext))
+            Try
+                IconCache.Add(ext, IconAPIClass.ExtractIcon.GetIconByExt(ext))
+            Catch ex As Exception
+                ' Without the shell a plain default icon stands for the extension.
+                IconCache.Add(ext, SystemIcons.Application)
+            End Try
         End If
         Return CType(IconCache.Item(ext), Icon)
     End Function
     Public Function GetSmallIconFromExt(ByVal ext As String) As Icon
         If Not SmallIconCache.ContainsKey(ext) Then
-            SmallIconCache.Add(ext, IconAPIClass.ExtractIcon.GetSmallIconByExt(ext))
+            Try
+                SmallIconCache.Add(ext, IconAPIClass.ExtractIcon.GetSmallIconByExt(ext))
+            Catch ex As Exception
+                SmallIconCache.Add(ext, SystemIcons.Application)
+            End Try
         End If
         Return CType(SmallIconCache.Item(ext), Icon)
     End Function
