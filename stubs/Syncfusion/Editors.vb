@@ -19,6 +19,19 @@ Namespace Syncfusion.Windows.Forms.Tools
         Inherits System.Windows.Forms.CheckBox
         Implements ISupportInitialize
 
+        ''' <summary>
+        ''' Set through CheckState, so that setting Checked also raises CheckStateChanged (Mono's
+        ''' CheckBox raises only CheckedChanged then).
+        ''' </summary>
+        Public Shadows Property Checked As Boolean
+            Get
+                Return MyBase.Checked
+            End Get
+            Set(ByVal value As Boolean)
+                CheckState = If(value, System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
+            End Set
+        End Property
+
         Public Property Style As CheckBoxAdvStyle
         Public Property ThemesEnabled As Boolean
         Public Property Office2007ColorScheme As Office2007Theme
