@@ -213,7 +213,7 @@ Namespace Microsoft.SharePoint
 
         ''' <summary>The folder a new folder or file goes into, and its name, from a URL or a bare name.</summary>
         Friend Sub SplitUrl(ByVal RequestUrl As String, ByVal Base As XElement, ByRef Parent As XElement, ByRef Name As String)
-            Dim U As String = RequestUrl.Replace("", "/").TrimEnd("/"c)
+            Dim U As String = RequestUrl.Replace("\", "/").TrimEnd("/"c)
             Dim I As Integer = U.LastIndexOf("/"c)
             Name = U.Substring(I + 1)
             Parent = If(I < 0, Base, Resolve(U.Substring(0, I), WebOf(Base)))
