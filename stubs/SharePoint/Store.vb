@@ -27,6 +27,7 @@ Namespace Microsoft.SharePoint
         ''' <summary>Server-relative path of the root web: "" for a site at the host root.</summary>
         Friend ReadOnly SitePath As String
         Private LoadedStamp As DateTime
+        Private Depth As Integer
         Private Shared ReadOnly Stores As New Dictionary(Of String, Store)
         Friend Shared ReadOnly UserName As String = Environment.UserName
         Friend Shared ReadOnly ReservedNames As String() = {"Id", "Name", "Version", "CheckedOutTo", "NeverCheckedIn", "ModerationStatus", "ModerationComment", "DirName", "Deleted"}
@@ -59,9 +60,7 @@ Namespace Microsoft.SharePoint
                 End If
             End SyncLock
             SyncLock S.Lock
-                S.LoadIfChanged()
-                S.Reconcile()
-                S.Save()
+                S.Refresh(True)
             End SyncLock
             Return S
         End Function
@@ -74,16 +73,20 @@ Namespace Microsoft.SharePoint
             Return New FileNotFoundException("The file or folder " & Url & " does not exist. It may have been deleted, moved or renamed.")
         End Function
 
-        Private Sub LoadIfChanged()
+        ''' <summary>
+        ''' Reads the XML again if a person changed it, and then takes in what is new on disk. Open
+        ''' always takes in the disk; every other use of the store checks the XML first, so an edit
+        ''' made while the program runs is never overwritten.
+        ''' </summary>
+        Private Sub Refresh(ByVal Always As Boolean)
             Dim Stamp As DateTime = If(File.Exists(XmlPath), File.GetLastWriteTimeUtc(XmlPath), DateTime.MinValue)
-            If Doc IsNot Nothing AndAlso Stamp = LoadedStamp Then Return
-            If File.Exists(XmlPath) Then
-                Doc = XDocument.Load(XmlPath)
-            Else
-                Doc = New XDocument(New XElement("Site"))
+            If Not Always AndAlso Doc IsNot Nothing AndAlso Stamp = LoadedStamp Then Return
+            If Doc Is Nothing OrElse Stamp <> LoadedStamp Then
+                Doc = If(File.Exists(XmlPath), XDocument.Load(XmlPath), New XDocument(New XElement("Site")))
+                Generation += 1
             End If
-            LoadedStamp = Stamp
-            Generation += 1
+            Reconcile()
+            Save()
         End Sub
 
         ''' <summary>Writes the XML after each change, so a person sees the state at once.</summary>
@@ -94,14 +97,21 @@ Namespace Microsoft.SharePoint
 
         Friend Function Locked(Of T)(ByVal Work As Func(Of T)) As T
             SyncLock Lock
-                Return Work()
+                If Depth = 0 Then Refresh(False)
+                Depth += 1
+                Try
+                    Return Work()
+                Finally
+                    Depth -= 1
+                End Try
             End SyncLock
         End Function
 
         Friend Sub Locked(ByVal Work As Action)
-            SyncLock Lock
-                Work()
-            End SyncLock
+            Locked(Function()
+                       Work()
+                       Return True
+                   End Function)
         End Sub
 #End Region
 
