@@ -138,12 +138,12 @@ Namespace Microsoft.SharePoint
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return S.Locked(Function()
-                                If ContentType Is Nothing Then Return List.Elements("Field").Select(Function(e) SPField.Create(e)).ToList()
-                                Return (From R In ContentType.Elements("FieldRef")
-                                        Let F = List.Elements("Field").FirstOrDefault(Function(e) Store.A(e, "Name") = Store.A(R, "Name"))
-                                        Where F IsNot Nothing
-                                        Select SPField.Create(F)).ToList()
-                            End Function).GetEnumerator()
+                If ContentType Is Nothing Then Return List.Elements("Field").Select(Function(e) SPField.Create(e)).ToList()
+                Return (From R In ContentType.Elements("FieldRef")
+                        Let F = List.Elements("Field").FirstOrDefault(Function(e) Store.A(e, "Name") = Store.A(R, "Name"))
+                        Where F IsNot Nothing
+                        Select SPField.Create(F)).ToList()
+            End Function).GetEnumerator()
         End Function
 
         ''' <summary>True if the list has a column with that internal or display name.</summary>
@@ -157,24 +157,24 @@ Namespace Microsoft.SharePoint
         ''' </summary>
         Public Function Add(ByVal strDisplayName As String, ByVal type As SPFieldType, ByVal bRequired As Boolean) As String
             Return S.Locked(Function()
-                                If ContainsField(strDisplayName) Then Throw New ArgumentException("A duplicate field name """ & strDisplayName & """ was found.")
-                                Dim Internal As String = XmlConvert.EncodeLocalName(strDisplayName)
-                                Dim Taken As Func(Of String, Boolean) = Function(n) List.Elements("Field").Any(Function(e) Store.A(e, "Name") = n) Or Store.ReservedNames.Contains(n)
-                                Dim Number As Integer = 0
-                                While Taken(If(Number = 0, Internal, Internal & Number))
-                                    Number += 1
-                                End While
-                                If Number > 0 Then Internal &= Number
-                                Dim Field As New XElement("Field", New XAttribute("Name", Internal), New XAttribute("DisplayName", strDisplayName), New XAttribute("Type", type.ToString))
-                                If bRequired Then Field.SetAttributeValue("Required", "True")
-                                Dim Last As XElement = List.Elements("Field").LastOrDefault()
-                                If Last Is Nothing Then List.AddFirst(Field) Else Last.AddAfterSelf(Field)
-                                For Each CT As XElement In List.Elements("ContentType")
-                                    CT.Add(New XElement("FieldRef", New XAttribute("Name", Internal)))
-                                Next
-                                S.Save()
-                                Return Internal
-                            End Function)
+                If ContainsField(strDisplayName) Then Throw New ArgumentException("A duplicate field name """ & strDisplayName & """ was found.")
+                Dim Internal As String = XmlConvert.EncodeLocalName(strDisplayName)
+                Dim Taken As Func(Of String, Boolean) = Function(n) List.Elements("Field").Any(Function(e) Store.A(e, "Name") = n) Or Store.ReservedNames.Contains(n)
+                Dim Number As Integer = 0
+                While Taken(If(Number = 0, Internal, Internal & Number))
+                    Number += 1
+                End While
+                If Number > 0 Then Internal &= Number
+                Dim Field As New XElement("Field", New XAttribute("Name", Internal), New XAttribute("DisplayName", strDisplayName), New XAttribute("Type", type.ToString))
+                If bRequired Then Field.SetAttributeValue("Required", "True")
+                Dim Last As XElement = List.Elements("Field").LastOrDefault()
+                If Last Is Nothing Then List.AddFirst(Field) Else Last.AddAfterSelf(Field)
+                For Each CT As XElement In List.Elements("ContentType")
+                    CT.Add(New XElement("FieldRef", New XAttribute("Name", Internal)))
+                Next
+                S.Save()
+                Return Internal
+            End Function)
         End Function
     End Class
 
@@ -261,9 +261,9 @@ Namespace Microsoft.SharePoint
         Default Public ReadOnly Property Item(ByVal name As String) As SPContentType
             Get
                 Return Web.R.S.Locked(Function()
-                                          Dim CT As XElement = List.Elements("ContentType").FirstOrDefault(Function(e) Store.A(e, "Name") = name)
-                                          Return If(CT Is Nothing, Nothing, New SPContentType(Web, Web.R.S, CT))
-                                      End Function)
+                    Dim CT As XElement = List.Elements("ContentType").FirstOrDefault(Function(e) Store.A(e, "Name") = name)
+                    Return If(CT Is Nothing, Nothing, New SPContentType(Web, Web.R.S, CT))
+                End Function)
             End Get
         End Property
     End Class

@@ -140,62 +140,62 @@ Namespace Microsoft.SharePoint
         ''' </summary>
         Public Sub CheckIn(ByVal comment As String, ByVal checkinType As SPCheckinType)
             S.Locked(Sub()
-                         Dim F As XElement = R.Live()
-                         If Store.A(F, "CheckedOutTo") Is Nothing Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not checked out.")
-                         F.SetAttributeValue("CheckedOutTo", Nothing)
-                         If Store.Flag(F, "NeverCheckedIn") Then
-                             F.SetAttributeValue("NeverCheckedIn", Nothing)
-                             F.SetAttributeValue("Version", If(checkinType = SPCheckinType.MinorCheckIn AndAlso Store.MinorOn(Store.ListOf(F)), "0.1", "1.0"))
-                             Store.SetModerationForNew(F, Store.GetLabel(F).Minor <> 0)
-                         ElseIf checkinType <> SPCheckinType.OverwriteCheckIn Then
-                             S.NewVersion(F, checkinType = SPCheckinType.MinorCheckIn, True)
-                         End If
-                         S.Save()
-                     End Sub)
+                Dim F As XElement = R.Live()
+                If Store.A(F, "CheckedOutTo") Is Nothing Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not checked out.")
+                F.SetAttributeValue("CheckedOutTo", Nothing)
+                If Store.Flag(F, "NeverCheckedIn") Then
+                    F.SetAttributeValue("NeverCheckedIn", Nothing)
+                    F.SetAttributeValue("Version", If(checkinType = SPCheckinType.MinorCheckIn AndAlso Store.MinorOn(Store.ListOf(F)), "0.1", "1.0"))
+                    Store.SetModerationForNew(F, Store.GetLabel(F).Minor <> 0)
+                ElseIf checkinType <> SPCheckinType.OverwriteCheckIn Then
+                    S.NewVersion(F, checkinType = SPCheckinType.MinorCheckIn, True)
+                End If
+                S.Save()
+            End Sub)
         End Sub
 
         ''' <summary>Replaces the content; where the library forces check-out the file must be checked out.</summary>
         Public Sub SaveBinary(ByVal file As Byte())
             S.Locked(Sub()
-                         Dim F As XElement = R.Live()
-                         If Store.A(F, "CheckedOutTo") Is Nothing AndAlso Store.Flag(Store.ListOf(F), "ForceCheckout") Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not checked out.  You must first check out this document before making changes.")
-                         S.Overwrite(F, file)
-                     End Sub)
+                Dim F As XElement = R.Live()
+                If Store.A(F, "CheckedOutTo") Is Nothing AndAlso Store.Flag(Store.ListOf(F), "ForceCheckout") Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not checked out.  You must first check out this document before making changes.")
+                S.Overwrite(F, file)
+            End Sub)
         End Sub
 
         ''' <summary>Checkout while checked out; Draft for a minor version or one not yet approved; else Published.</summary>
         Public ReadOnly Property Level As SPFileLevel
             Get
                 Return S.Locked(Function()
-                                    Dim F As XElement = R.Live()
-                                    If Store.A(F, "CheckedOutTo") IsNot Nothing Then Return SPFileLevel.Checkout
-                                    If Store.GetLabel(F).Minor <> 0 OrElse (Store.Moderated(Store.ListOf(F)) AndAlso Store.A(F, "ModerationStatus") <> SPModerationStatusType.Approved.ToString) Then Return SPFileLevel.Draft
-                                    Return SPFileLevel.Published
-                                End Function)
+                    Dim F As XElement = R.Live()
+                    If Store.A(F, "CheckedOutTo") IsNot Nothing Then Return SPFileLevel.Checkout
+                    If Store.GetLabel(F).Minor <> 0 OrElse (Store.Moderated(Store.ListOf(F)) AndAlso Store.A(F, "ModerationStatus") <> SPModerationStatusType.Approved.ToString) Then Return SPFileLevel.Draft
+                    Return SPFileLevel.Published
+                End Function)
             End Get
         End Property
 
         ''' <summary>Makes a minor version the next major one (0.3 → 1.0), Pending where approval is on.</summary>
         Public Sub Publish(ByVal comment As String)
             S.Locked(Sub()
-                         Dim F As XElement = R.Live()
-                         If Store.A(F, "CheckedOutTo") IsNot Nothing Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is checked out and cannot be published.")
-                         If Not Store.MinorOn(Store.ListOf(F)) OrElse Store.GetLabel(F).Minor = 0 Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ has no minor version to publish.")
-                         S.NewVersion(F, False)
-                         S.Save()
-                     End Sub)
+                Dim F As XElement = R.Live()
+                If Store.A(F, "CheckedOutTo") IsNot Nothing Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is checked out and cannot be published.")
+                If Not Store.MinorOn(Store.ListOf(F)) OrElse Store.GetLabel(F).Minor = 0 Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ has no minor version to publish.")
+                S.NewVersion(F, False)
+                S.Save()
+            End Sub)
         End Sub
 
         ''' <summary>Approves a version that is Pending; throws where approval is off or nothing is pending.</summary>
         Public Sub Approve(ByVal comment As String)
             S.Locked(Sub()
-                         Dim F As XElement = R.Live()
-                         If Not Store.Moderated(Store.ListOf(F)) Then Throw New InvalidOperationException("Content approval is not enabled for the library of """ & S.Url(F) & """.")
-                         If Store.A(F, "CheckedOutTo") IsNot Nothing OrElse Store.A(F, "ModerationStatus") <> SPModerationStatusType.Pending.ToString Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not pending approval.")
-                         F.SetAttributeValue("ModerationStatus", SPModerationStatusType.Approved.ToString)
-                         F.SetAttributeValue("ModerationComment", comment)
-                         S.Save()
-                     End Sub)
+                Dim F As XElement = R.Live()
+                If Not Store.Moderated(Store.ListOf(F)) Then Throw New InvalidOperationException("Content approval is not enabled for the library of """ & S.Url(F) & """.")
+                If Store.A(F, "CheckedOutTo") IsNot Nothing OrElse Store.A(F, "ModerationStatus") <> SPModerationStatusType.Pending.ToString Then Throw New InvalidOperationException("The file """ & S.Url(F) & """ is not pending approval.")
+                F.SetAttributeValue("ModerationStatus", SPModerationStatusType.Approved.ToString)
+                F.SetAttributeValue("ModerationComment", comment)
+                S.Save()
+            End Sub)
         End Sub
 
         Public ReadOnly Property UIVersionLabel As String
@@ -240,19 +240,19 @@ Namespace Microsoft.SharePoint
         Public Function Add(ByVal urlOfFile As String, ByVal file As Byte(), ByVal overwrite As Boolean) As SPFile
             Dim S As Store = Folder.R.S
             Return S.Locked(Function()
-                                Dim Parent As XElement = Nothing
-                                Dim Name As String = Nothing
-                                S.SplitUrl(urlOfFile, Folder.R.Live(), Parent, Name)
-                                Dim F As XElement = Store.Child(Parent, "File", "Name", Name)
-                                If F IsNot Nothing Then
-                                    If Not overwrite Then Throw New InvalidOperationException("A file with the name " & S.Url(F) & " already exists. It was last modified by " & Store.A(F, "Modified_x0020_By") & ".")
-                                    S.Overwrite(F, file)
-                                Else
-                                    If Store.Child(Parent, "Folder", "Name", Name) IsNot Nothing Then Throw New InvalidOperationException("A folder with the name " & Name & " already exists.")
-                                    F = S.AddFile(Parent, Name, file)
-                                End If
-                                Return New SPFile(Folder.Site, F)
-                            End Function)
+                Dim Parent As XElement = Nothing
+                Dim Name As String = Nothing
+                S.SplitUrl(urlOfFile, Folder.R.Live(), Parent, Name)
+                Dim F As XElement = Store.Child(Parent, "File", "Name", Name)
+                If F IsNot Nothing Then
+                    If Not overwrite Then Throw New InvalidOperationException("A file with the name " & S.Url(F) & " already exists. It was last modified by " & Store.A(F, "Modified_x0020_By") & ".")
+                    S.Overwrite(F, file)
+                Else
+                    If Store.Child(Parent, "Folder", "Name", Name) IsNot Nothing Then Throw New InvalidOperationException("A folder with the name " & Name & " already exists.")
+                    F = S.AddFile(Parent, Name, file)
+                End If
+                Return New SPFile(Folder.Site, F)
+            End Function)
         End Function
     End Class
 

@@ -99,10 +99,10 @@ Namespace Microsoft.SharePoint
             Get
                 If _Item Is Nothing Then
                     _Item = S.Locked(Function()
-                                         Dim El As XElement = R.Live()
-                                         If Store.Kind(El) = "List" OrElse Store.IsForms(El) Then Return Nothing
-                                         Return New SPListItem(Site, El, Me)
-                                     End Function)
+                        Dim El As XElement = R.Live()
+                        If Store.Kind(El) = "List" OrElse Store.IsForms(El) Then Return Nothing
+                        Return New SPListItem(Site, El, Me)
+                    End Function)
                 End If
                 Return _Item
             End Get
@@ -112,10 +112,10 @@ Namespace Microsoft.SharePoint
         Public ReadOnly Property Properties As Hashtable
             Get
                 Return S.Locked(Function()
-                                    Dim Bag As New Hashtable
-                                    Bag("vti_timecreated") = Store.ToTime(Store.A(R.Live(), "Created"))
-                                    Return Bag
-                                End Function)
+                    Dim Bag As New Hashtable
+                    Bag("vti_timecreated") = Store.ToTime(Store.A(R.Live(), "Created"))
+                    Return Bag
+                End Function)
             End Get
         End Property
 
@@ -162,13 +162,13 @@ Namespace Microsoft.SharePoint
         ''' <summary>Makes the folder at a server-relative URL (or name) and returns it; an existing one is returned as it is.</summary>
         Public Function Add(ByVal strUrl As String) As SPFolder
             Return Folder.R.S.Locked(Function()
-                                         Dim Parent As XElement = Nothing
-                                         Dim Name As String = Nothing
-                                         Folder.R.S.SplitUrl(strUrl, Folder.R.Live(), Parent, Name)
-                                         Dim El As XElement = Store.Child(Parent, "Folder", "Name", Name)
-                                         If El Is Nothing Then El = Folder.R.S.AddFolder(Parent, Name)
-                                         Return New SPFolder(Folder.Site, El)
-                                     End Function)
+                Dim Parent As XElement = Nothing
+                Dim Name As String = Nothing
+                Folder.R.S.SplitUrl(strUrl, Folder.R.Live(), Parent, Name)
+                Dim El As XElement = Store.Child(Parent, "Folder", "Name", Name)
+                If El Is Nothing Then El = Folder.R.S.AddFolder(Parent, Name)
+                Return New SPFolder(Folder.Site, El)
+            End Function)
         End Function
     End Class
 

@@ -53,14 +53,14 @@ Namespace Microsoft.SharePoint
 
         Public Sub Update()
             S.Locked(Sub()
-                         Dim L As XElement = R.Live()
-                         If _NewTitle IsNot Nothing AndAlso _NewTitle <> Store.A(L, "Title") Then
-                             If Store.Child(L.Parent, "List", "Title", _NewTitle) IsNot Nothing Then Throw New InvalidOperationException("A list, survey, discussion board, or document library with the specified title already exists in this Web site.  Please choose another title.")
-                             L.SetAttributeValue("Title", _NewTitle)
-                         End If
-                         _NewTitle = Nothing
-                         S.Save()
-                     End Sub)
+                Dim L As XElement = R.Live()
+                If _NewTitle IsNot Nothing AndAlso _NewTitle <> Store.A(L, "Title") Then
+                    If Store.Child(L.Parent, "List", "Title", _NewTitle) IsNot Nothing Then Throw New InvalidOperationException("A list, survey, discussion board, or document library with the specified title already exists in this Web site.  Please choose another title.")
+                    L.SetAttributeValue("Title", _NewTitle)
+                End If
+                _NewTitle = Nothing
+                S.Save()
+            End Sub)
         End Sub
 
         Public ReadOnly Property RootFolder As SPFolder
@@ -136,35 +136,35 @@ Namespace Microsoft.SharePoint
         ''' </summary>
         Public Function GetItems(ByVal query As SPQuery) As SPListItemCollection
             Return S.Locked(Function()
-                                Dim L As XElement = R.Live()
-                                Dim Parsed As XElement
-                                Dim Scope As String
-                                Try
-                                    Parsed = XElement.Parse("<Query>" & query.Query & "</Query>")
-                                    Scope = Store.A(XElement.Parse("<View " & query.ViewAttributes & "/>"), "Scope")
-                                Catch ex As Exception
-                                    Throw New InvalidOperationException("Cannot complete this action." & vbCrLf & vbCrLf & "Please try again.", ex)
-                                End Try
-                                Dim Start As XElement = L
-                                If query.Folder IsNot Nothing Then Start = S.Find(query.Folder.R.Id)
-                                Dim Found As New List(Of XElement)
-                                If S.IsLive(Start) AndAlso Store.ListOf(Start) Is L Then
-                                    Dim Candidates As IEnumerable(Of XElement)
-                                    If String.Equals(Scope, "Recursive", StringComparison.OrdinalIgnoreCase) Then
-                                        Candidates = ItemsUnder(Start, True, False)
-                                    ElseIf String.Equals(Scope, "RecursiveAll", StringComparison.OrdinalIgnoreCase) Then
-                                        Candidates = ItemsUnder(Start, True, True)
-                                    Else
-                                        Candidates = ItemsUnder(Start, False, True)
-                                    End If
-                                    Dim Where As XElement = Parsed.Element("Where")
-                                    For Each El As XElement In Candidates
-                                        Dim Item As New SPListItem(Site, El, Nothing)
-                                        If Where Is Nothing OrElse Where.Elements().All(Function(c) Matches(c, Item)) Then Found.Add(El)
-                                    Next
-                                End If
-                                Return New SPListItemCollection(Site, Found)
-                            End Function)
+                Dim L As XElement = R.Live()
+                Dim Parsed As XElement
+                Dim Scope As String
+                Try
+                    Parsed = XElement.Parse("<Query>" & query.Query & "</Query>")
+                    Scope = Store.A(XElement.Parse("<View " & query.ViewAttributes & "/>"), "Scope")
+                Catch ex As Exception
+                    Throw New InvalidOperationException("Cannot complete this action." & vbCrLf & vbCrLf & "Please try again.", ex)
+                End Try
+                Dim Start As XElement = L
+                If query.Folder IsNot Nothing Then Start = S.Find(query.Folder.R.Id)
+                Dim Found As New List(Of XElement)
+                If S.IsLive(Start) AndAlso Store.ListOf(Start) Is L Then
+                    Dim Candidates As IEnumerable(Of XElement)
+                    If String.Equals(Scope, "Recursive", StringComparison.OrdinalIgnoreCase) Then
+                        Candidates = ItemsUnder(Start, True, False)
+                    ElseIf String.Equals(Scope, "RecursiveAll", StringComparison.OrdinalIgnoreCase) Then
+                        Candidates = ItemsUnder(Start, True, True)
+                    Else
+                        Candidates = ItemsUnder(Start, False, True)
+                    End If
+                    Dim Where As XElement = Parsed.Element("Where")
+                    For Each El As XElement In Candidates
+                        Dim Item As New SPListItem(Site, El, Nothing)
+                        If Where Is Nothing OrElse Where.Elements().All(Function(c) Matches(c, Item)) Then Found.Add(El)
+                    Next
+                End If
+                Return New SPListItemCollection(Site, Found)
+            End Function)
         End Function
 
         Private Shared Function ItemsUnder(ByVal Start As XElement, ByVal Deep As Boolean, ByVal WithFolders As Boolean) As List(Of XElement)
@@ -258,10 +258,10 @@ Namespace Microsoft.SharePoint
         Default Public ReadOnly Property Item(ByVal uniqueID As Guid) As SPList
             Get
                 Return Web.R.S.Locked(Function()
-                                          Dim L As XElement = Source().FirstOrDefault(Function(e) Store.A(e, "Id") = uniqueID.ToString("D"))
-                                          If L Is Nothing Then Throw New ArgumentException("List does not exist." & vbCrLf & vbCrLf & "The page you selected contains a list that does not exist.  It may have been deleted by another user.")
-                                          Return SPList.Create(Web.Site, L)
-                                      End Function)
+                    Dim L As XElement = Source().FirstOrDefault(Function(e) Store.A(e, "Id") = uniqueID.ToString("D"))
+                    If L Is Nothing Then Throw New ArgumentException("List does not exist." & vbCrLf & vbCrLf & "The page you selected contains a list that does not exist.  It may have been deleted by another user.")
+                    Return SPList.Create(Web.Site, L)
+                End Function)
             End Get
         End Property
 

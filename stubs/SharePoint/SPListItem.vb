@@ -57,52 +57,52 @@ Namespace Microsoft.SharePoint
         Default Public Property Item(ByVal fieldName As String) As Object
             Get
                 Return S.Locked(Function() As Object
-                                    Dim El As XElement = R.Live()
-                                    If fieldName = "ContentTypeId" Then Return New SPContentTypeId(SPContentType.IdOf(ContentTypeElement(El)))
-                                    Dim F As XElement = FieldDef(Store.ListOf(El), fieldName)
-                                    Dim Raw As String = Nothing
-                                    If Not Pending.TryGetValue(Store.A(F, "Name"), Raw) Then Raw = Store.A(El, AttributeName(Store.A(F, "Name")))
-                                    If Raw Is Nothing Then Return Nothing
-                                    Select Case SPField.FieldTypeOf(F)
-                                        Case SPFieldType.DateTime
-                                            Return Store.ToTime(Raw).ToLocalTime
-                                        Case SPFieldType.Boolean
-                                            Return Raw = "1" OrElse String.Equals(Raw, "True", StringComparison.OrdinalIgnoreCase)
-                                        Case SPFieldType.Number, SPFieldType.Currency
-                                            Return Double.Parse(Raw, CultureInfo.InvariantCulture)
-                                        Case Else
-                                            Return Raw
-                                    End Select
-                                End Function)
+                    Dim El As XElement = R.Live()
+                    If fieldName = "ContentTypeId" Then Return New SPContentTypeId(SPContentType.IdOf(ContentTypeElement(El)))
+                    Dim F As XElement = FieldDef(Store.ListOf(El), fieldName)
+                    Dim Raw As String = Nothing
+                    If Not Pending.TryGetValue(Store.A(F, "Name"), Raw) Then Raw = Store.A(El, AttributeName(Store.A(F, "Name")))
+                    If Raw Is Nothing Then Return Nothing
+                    Select Case SPField.FieldTypeOf(F)
+                        Case SPFieldType.DateTime
+                            Return Store.ToTime(Raw).ToLocalTime
+                        Case SPFieldType.Boolean
+                            Return Raw = "1" OrElse String.Equals(Raw, "True", StringComparison.OrdinalIgnoreCase)
+                        Case SPFieldType.Number, SPFieldType.Currency
+                            Return Double.Parse(Raw, CultureInfo.InvariantCulture)
+                        Case Else
+                            Return Raw
+                    End Select
+                End Function)
             End Get
             Set(ByVal value As Object)
                 S.Locked(Sub()
-                             Dim El As XElement = R.Live()
-                             Dim List As XElement = Store.ListOf(El)
-                             If fieldName = "ContentTypeId" Then
-                                 Dim Id As String = If(TypeOf value Is SPContentTypeId, CType(value, SPContentTypeId).Value, CStr(value))
-                                 Dim CT As XElement = List.Elements("ContentType").FirstOrDefault(Function(e) String.Equals(SPContentType.IdOf(e), Id, StringComparison.OrdinalIgnoreCase))
-                                 If CT Is Nothing Then Throw New ArgumentException("Value does not fall within the expected range.")
-                                 Pending("ContentType") = Store.A(CT, "Name")
-                                 Return
-                             End If
-                             Dim F As XElement = FieldDef(List, fieldName)
-                             Dim Raw As String = Nothing
-                             If value IsNot Nothing AndAlso Not TypeOf value Is DBNull Then
-                                 Select Case SPField.FieldTypeOf(F)
-                                     Case SPFieldType.DateTime
-                                         Raw = Store.ToText(CDate(value))
-                                     Case SPFieldType.Boolean
-                                         Raw = If(CBool(value), "True", "False")
-                                     Case SPFieldType.Number, SPFieldType.Currency
-                                         Raw = CDbl(value).ToString(CultureInfo.InvariantCulture)
-                                     Case Else
-                                         Raw = CStr(value)
-                                 End Select
-                             End If
-                             If Store.A(F, "Name") = "ContentType" AndAlso Not List.Elements("ContentType").Any(Function(e) Store.A(e, "Name") = Raw) Then Throw New ArgumentException("Value does not fall within the expected range.")
-                             Pending(Store.A(F, "Name")) = Raw
-                         End Sub)
+                    Dim El As XElement = R.Live()
+                    Dim List As XElement = Store.ListOf(El)
+                    If fieldName = "ContentTypeId" Then
+                        Dim Id As String = If(TypeOf value Is SPContentTypeId, CType(value, SPContentTypeId).Value, CStr(value))
+                        Dim CT As XElement = List.Elements("ContentType").FirstOrDefault(Function(e) String.Equals(SPContentType.IdOf(e), Id, StringComparison.OrdinalIgnoreCase))
+                        If CT Is Nothing Then Throw New ArgumentException("Value does not fall within the expected range.")
+                        Pending("ContentType") = Store.A(CT, "Name")
+                        Return
+                    End If
+                    Dim F As XElement = FieldDef(List, fieldName)
+                    Dim Raw As String = Nothing
+                    If value IsNot Nothing AndAlso Not TypeOf value Is DBNull Then
+                        Select Case SPField.FieldTypeOf(F)
+                            Case SPFieldType.DateTime
+                                Raw = Store.ToText(CDate(value))
+                            Case SPFieldType.Boolean
+                                Raw = If(CBool(value), "True", "False")
+                            Case SPFieldType.Number, SPFieldType.Currency
+                                Raw = CDbl(value).ToString(CultureInfo.InvariantCulture)
+                            Case Else
+                                Raw = CStr(value)
+                        End Select
+                    End If
+                    If Store.A(F, "Name") = "ContentType" AndAlso Not List.Elements("ContentType").Any(Function(e) Store.A(e, "Name") = Raw) Then Throw New ArgumentException("Value does not fall within the expected range.")
+                    Pending(Store.A(F, "Name")) = Raw
+                End Sub)
             End Set
         End Property
 
@@ -125,28 +125,28 @@ Namespace Microsoft.SharePoint
 
         Private Sub Commit(ByVal Normal As Boolean, ByVal Increment As Boolean)
             S.Locked(Sub()
-                         Dim El As XElement = R.Live()
-                         Dim IsFile As Boolean = Store.Kind(El) = "File"
-                         If IsFile AndAlso Increment AndAlso Store.A(El, "CheckedOutTo") Is Nothing Then S.NewVersion(El, True)
-                         Dim NewName As String = Nothing
-                         If Pending.TryGetValue("FileLeafRef", NewName) AndAlso NewName IsNot Nothing Then S.Rename(El, NewName)
-                         For Each Pair As KeyValuePair(Of String, String) In Pending
-                             If Pair.Key = "FileLeafRef" Then Continue For
-                             If Pair.Key = "Modified" AndAlso Pair.Value IsNot Nothing Then
-                                 S.SetModified(El, Pair.Value)
-                             Else
-                                 El.SetAttributeValue(Pair.Key, Pair.Value)
-                             End If
-                         Next
-                         If Normal Then
-                             If Not Pending.ContainsKey("Modified") Then S.SetModified(El, Store.ToText(DateTime.UtcNow))
-                             If Not Pending.ContainsKey("Modified_x0020_By") Then El.SetAttributeValue("Modified_x0020_By", Store.UserName)
-                             If Not IsFile AndAlso Store.Moderated(Store.ListOf(El)) Then El.SetAttributeValue("ModerationStatus", SPModerationStatusType.Pending.ToString)
-                         End If
-                         If _Moderation IsNot Nothing Then _Moderation.Save(El)
-                         Pending.Clear()
-                         S.Save()
-                     End Sub)
+                Dim El As XElement = R.Live()
+                Dim IsFile As Boolean = Store.Kind(El) = "File"
+                If IsFile AndAlso Increment AndAlso Store.A(El, "CheckedOutTo") Is Nothing Then S.NewVersion(El, True)
+                Dim NewName As String = Nothing
+                If Pending.TryGetValue("FileLeafRef", NewName) AndAlso NewName IsNot Nothing Then S.Rename(El, NewName)
+                For Each Pair As KeyValuePair(Of String, String) In Pending
+                    If Pair.Key = "FileLeafRef" Then Continue For
+                    If Pair.Key = "Modified" AndAlso Pair.Value IsNot Nothing Then
+                        S.SetModified(El, Pair.Value)
+                    Else
+                        El.SetAttributeValue(Pair.Key, Pair.Value)
+                    End If
+                Next
+                If Normal Then
+                    If Not Pending.ContainsKey("Modified") Then S.SetModified(El, Store.ToText(DateTime.UtcNow))
+                    If Not Pending.ContainsKey("Modified_x0020_By") Then El.SetAttributeValue("Modified_x0020_By", Store.UserName)
+                    If Not IsFile AndAlso Store.Moderated(Store.ListOf(El)) Then El.SetAttributeValue("ModerationStatus", SPModerationStatusType.Pending.ToString)
+                End If
+                If _Moderation IsNot Nothing Then _Moderation.Save(El)
+                Pending.Clear()
+                S.Save()
+            End Sub)
         End Sub
 
         ''' <summary>The list's columns (Add puts a new one in the list and its content types).</summary>
@@ -160,10 +160,10 @@ Namespace Microsoft.SharePoint
         Public ReadOnly Property ModerationInformation As SPModerationInformation
             Get
                 Return S.Locked(Function()
-                                    If Not Store.Moderated(Store.ListOf(R.Live())) Then Return Nothing
-                                    If _Moderation Is Nothing Then _Moderation = New SPModerationInformation(Me)
-                                    Return _Moderation
-                                End Function)
+                    If Not Store.Moderated(Store.ListOf(R.Live())) Then Return Nothing
+                    If _Moderation Is Nothing Then _Moderation = New SPModerationInformation(Me)
+                    Return _Moderation
+                End Function)
             End Get
         End Property
 
@@ -184,11 +184,11 @@ Namespace Microsoft.SharePoint
             Get
                 If TypeOf Owner Is SPFile Then Return CType(Owner, SPFile)
                 Return S.Locked(Function() As SPFile
-                                    If Store.Kind(R.Live()) <> "File" Then Return Nothing
-                                    Dim F As New SPFile(Site, R.Live())
-                                    F._Item = Me
-                                    Return F
-                                End Function)
+                    If Store.Kind(R.Live()) <> "File" Then Return Nothing
+                    Dim F As New SPFile(Site, R.Live())
+                    F._Item = Me
+                    Return F
+                End Function)
             End Get
         End Property
 
@@ -197,11 +197,11 @@ Namespace Microsoft.SharePoint
             Get
                 If TypeOf Owner Is SPFolder Then Return CType(Owner, SPFolder)
                 Return S.Locked(Function() As SPFolder
-                                    If Store.Kind(R.Live()) <> "Folder" Then Return Nothing
-                                    Dim F As New SPFolder(Site, R.Live())
-                                    F._Item = Me
-                                    Return F
-                                End Function)
+                    If Store.Kind(R.Live()) <> "Folder" Then Return Nothing
+                    Dim F As New SPFolder(Site, R.Live())
+                    F._Item = Me
+                    Return F
+                End Function)
             End Get
         End Property
 
@@ -214,9 +214,9 @@ Namespace Microsoft.SharePoint
         Public ReadOnly Property ContentType As SPContentType
             Get
                 Return S.Locked(Function()
-                                    Dim CT As XElement = ContentTypeElement(R.Live())
-                                    Return If(CT Is Nothing, Nothing, New SPContentType(New SPWeb(Site, Store.WebOf(CT)), S, CT))
-                                End Function)
+                    Dim CT As XElement = ContentTypeElement(R.Live())
+                    Return If(CT Is Nothing, Nothing, New SPContentType(New SPWeb(Site, Store.WebOf(CT)), S, CT))
+                End Function)
             End Get
         End Property
 
@@ -230,12 +230,12 @@ Namespace Microsoft.SharePoint
         Public ReadOnly Property Properties As Hashtable
             Get
                 Return S.Locked(Function()
-                                    Dim Bag As New Hashtable
-                                    For Each At As XAttribute In R.Live().Attributes()
-                                        Bag(At.Name.LocalName) = At.Value
-                                    Next
-                                    Return Bag
-                                End Function)
+                    Dim Bag As New Hashtable
+                    For Each At As XAttribute In R.Live().Attributes()
+                        Bag(At.Name.LocalName) = At.Value
+                    Next
+                    Return Bag
+                End Function)
             End Get
         End Property
     End Class

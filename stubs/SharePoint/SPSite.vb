@@ -60,20 +60,20 @@ Namespace Microsoft.SharePoint
         Default Public ReadOnly Property Item(ByVal id As Guid) As SPWeb
             Get
                 Return Site.S.Locked(Function()
-                                         Dim W As XElement = Source().FirstOrDefault(Function(e) Store.A(e, "Id") = id.ToString("D"))
-                                         If W Is Nothing Then Throw New FileNotFoundException("There is no Web site with the ID " & id.ToString & " in this site collection.")
-                                         Return New SPWeb(Site, W)
-                                     End Function)
+                    Dim W As XElement = Source().FirstOrDefault(Function(e) Store.A(e, "Id") = id.ToString("D"))
+                    If W Is Nothing Then Throw New FileNotFoundException("There is no Web site with the ID " & id.ToString & " in this site collection.")
+                    Return New SPWeb(Site, W)
+                End Function)
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ByVal name As String) As SPWeb
             Get
                 Return Site.S.Locked(Function()
-                                         Dim W As XElement = Source().FirstOrDefault(Function(e) String.Equals(Store.A(e, "Name"), name, StringComparison.OrdinalIgnoreCase))
-                                         If W Is Nothing Then Throw New FileNotFoundException("There is no Web named """ & name & """.")
-                                         Return New SPWeb(Site, W)
-                                     End Function)
+                    Dim W As XElement = Source().FirstOrDefault(Function(e) String.Equals(Store.A(e, "Name"), name, StringComparison.OrdinalIgnoreCase))
+                    If W Is Nothing Then Throw New FileNotFoundException("There is no Web named """ & name & """.")
+                    Return New SPWeb(Site, W)
+                End Function)
             End Get
         End Property
     End Class

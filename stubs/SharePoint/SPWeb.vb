@@ -55,20 +55,20 @@ Namespace Microsoft.SharePoint
 
         Public Sub Update()
             S.Locked(Sub()
-                         Dim W As XElement = R.Live()
-                         If _NewName IsNot Nothing Then S.Rename(W, _NewName)
-                         _NewName = Nothing
-                         S.Save()
-                     End Sub)
+                Dim W As XElement = R.Live()
+                If _NewName IsNot Nothing Then S.Rename(W, _NewName)
+                _NewName = Nothing
+                S.Save()
+            End Sub)
         End Sub
 
         ''' <summary>Deletes the web for good; the root web and a web with sub-webs cannot be deleted.</summary>
         Public Sub Delete()
             S.Locked(Sub()
-                         Dim W As XElement = R.Live()
-                         If IsRootWeb OrElse W.Elements("Web").Any() Then Throw New InvalidOperationException("Error deleting Web site """ & S.Url(W) & """. You can't delete a site that has subsites.")
-                         S.Remove(W)
-                     End Sub)
+                Dim W As XElement = R.Live()
+                If IsRootWeb OrElse W.Elements("Web").Any() Then Throw New InvalidOperationException("Error deleting Web site """ & S.Url(W) & """. You can't delete a site that has subsites.")
+                S.Remove(W)
+            End Sub)
         End Sub
 
         Public ReadOnly Property Site As SPSite
@@ -122,10 +122,10 @@ Namespace Microsoft.SharePoint
         ''' <summary>A file by URL (absolute, server-relative or relative to this web); Exists is False when there is none.</summary>
         Public Function GetFile(ByVal strUrl As String) As SPFile
             Return S.Locked(Function()
-                                Dim El As XElement = S.Resolve(strUrl, R.Live())
-                                If El IsNot Nothing AndAlso Store.Kind(El) = "File" Then Return New SPFile(_Site, El)
-                                Return New SPFile(_Site, Nothing, S.Normalize(strUrl, R.Live()))
-                            End Function)
+                Dim El As XElement = S.Resolve(strUrl, R.Live())
+                If El IsNot Nothing AndAlso Store.Kind(El) = "File" Then Return New SPFile(_Site, El)
+                Return New SPFile(_Site, Nothing, S.Normalize(strUrl, R.Live()))
+            End Function)
         End Function
 
         Public Function GetFile(ByVal uniqueId As Guid) As SPFile
@@ -135,10 +135,10 @@ Namespace Microsoft.SharePoint
         ''' <summary>A folder by URL; a library's URL gives its root folder. Exists is False when there is none.</summary>
         Public Function GetFolder(ByVal strUrl As String) As SPFolder
             Return S.Locked(Function()
-                                Dim El As XElement = S.Resolve(strUrl, R.Live())
-                                If El IsNot Nothing AndAlso (Store.Kind(El) = "Folder" Or Store.Kind(El) = "List") Then Return New SPFolder(_Site, El)
-                                Return New SPFolder(_Site, Nothing, S.Normalize(strUrl, R.Live()))
-                            End Function)
+                Dim El As XElement = S.Resolve(strUrl, R.Live())
+                If El IsNot Nothing AndAlso (Store.Kind(El) = "Folder" Or Store.Kind(El) = "List") Then Return New SPFolder(_Site, El)
+                Return New SPFolder(_Site, Nothing, S.Normalize(strUrl, R.Live()))
+            End Function)
         End Function
 
         Public Function GetFolder(ByVal uniqueId As Guid) As SPFolder
@@ -155,39 +155,39 @@ Namespace Microsoft.SharePoint
         ''' <summary>The web, list, folder or file at a URL.</summary>
         Public Function GetObject(ByVal strUrl As String) As Object
             Return S.Locked(Function() As Object
-                                Dim El As XElement = S.Resolve(strUrl, R.Live())
-                                If El Is Nothing Then Throw New FileNotFoundException("There is nothing at " & strUrl & ".")
-                                Select Case Store.Kind(El)
-                                    Case "Web"
-                                        Return New SPWeb(_Site, El)
-                                    Case "List"
-                                        Return SPList.Create(_Site, El)
-                                    Case "Folder"
-                                        Return New SPFolder(_Site, El)
-                                    Case Else
-                                        Return New SPFile(_Site, El)
-                                End Select
-                            End Function)
+                Dim El As XElement = S.Resolve(strUrl, R.Live())
+                If El Is Nothing Then Throw New FileNotFoundException("There is nothing at " & strUrl & ".")
+                Select Case Store.Kind(El)
+                    Case "Web"
+                        Return New SPWeb(_Site, El)
+                    Case "List"
+                        Return SPList.Create(_Site, El)
+                    Case "Folder"
+                        Return New SPFolder(_Site, El)
+                    Case Else
+                        Return New SPFile(_Site, El)
+                End Select
+            End Function)
         End Function
 
         ''' <summary>The list at a URL (its root folder or anything in it).</summary>
         Public Function GetList(ByVal strUrl As String) As SPList
             Return S.Locked(Function()
-                                Dim El As XElement = S.Resolve(strUrl, R.Live())
-                                If El IsNot Nothing Then El = Store.ListOf(El)
-                                If El Is Nothing Then Throw New FileNotFoundException("There is no list at " & strUrl & ".")
-                                Return SPList.Create(_Site, El)
-                            End Function)
+                Dim El As XElement = S.Resolve(strUrl, R.Live())
+                If El IsNot Nothing Then El = Store.ListOf(El)
+                If El Is Nothing Then Throw New FileNotFoundException("There is no list at " & strUrl & ".")
+                Return SPList.Create(_Site, El)
+            End Function)
         End Function
 
         ''' <summary>The web's users (User elements in the XML); a sub-web without any has the root web's.</summary>
         Public ReadOnly Property Users As SPUserCollection
             Get
                 Return S.Locked(Function()
-                                    Dim W As XElement = R.Live()
-                                    If Not W.Elements("User").Any() Then W = S.RootWeb()
-                                    Return New SPUserCollection(W.Elements("User").Select(Function(e) New SPUser(Store.A(e, "LoginName"), If(Store.A(e, "Name"), Store.A(e, "LoginName")))).ToList())
-                                End Function)
+                    Dim W As XElement = R.Live()
+                    If Not W.Elements("User").Any() Then W = S.RootWeb()
+                    Return New SPUserCollection(W.Elements("User").Select(Function(e) New SPUser(Store.A(e, "LoginName"), If(Store.A(e, "Name"), Store.A(e, "LoginName")))).ToList())
+                End Function)
             End Get
         End Property
 
@@ -218,12 +218,12 @@ Namespace Microsoft.SharePoint
         ''' <summary>Deletes everything in the bin for good.</summary>
         Public Sub DeleteAll()
             Web.R.S.Locked(Sub()
-                               Dim Bin As XElement = Web.R.Live().Element("RecycleBin")
-                               If Bin Is Nothing Then Return
-                               For Each El As XElement In Bin.Elements().ToList()
-                                   Web.R.S.Remove(El)
-                               Next
-                           End Sub)
+                Dim Bin As XElement = Web.R.Live().Element("RecycleBin")
+                If Bin Is Nothing Then Return
+                For Each El As XElement In Bin.Elements().ToList()
+                    Web.R.S.Remove(El)
+                Next
+            End Sub)
         End Sub
     End Class
 

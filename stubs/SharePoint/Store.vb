@@ -109,9 +109,9 @@ Namespace Microsoft.SharePoint
 
         Friend Sub Locked(ByVal Work As Action)
             Locked(Function()
-                       Work()
-                       Return True
-                   End Function)
+                Work()
+                Return True
+            End Function)
         End Sub
 #End Region
 
