@@ -200,7 +200,10 @@ Namespace Microsoft.SharePoint
                     End If
                     If TypeOf Actual Is Boolean Then Return CBool(Actual) = (Value.Value = "1" Or String.Equals(Value.Value, "True", StringComparison.OrdinalIgnoreCase))
                     If TypeOf Actual Is Double Then Return CDbl(Actual) = Double.Parse(Value.Value, Globalization.CultureInfo.InvariantCulture)
-                    Return String.Equals(CStr(Actual), Value.Value, StringComparison.OrdinalIgnoreCase)
+                    If String.Equals(CStr(Actual), Value.Value, StringComparison.OrdinalIgnoreCase) Then Return True
+                    ' A user may be stored by login and searched by display name, or the other way round.
+                    If SPField.FieldTypeOf(SPListItem.FieldDef(Store.ListOf(Item.R.El()), Store.A(Ref, "Name"))) <> SPFieldType.User Then Return False
+                    Return Item.R.S.UsersOf(Store.WebOf(Item.R.El())).Any(Function(u) (String.Equals(Store.A(u, "LoginName"), CStr(Actual), StringComparison.OrdinalIgnoreCase) And String.Equals(Store.A(u, "Name"), Value.Value, StringComparison.OrdinalIgnoreCase)) Or (String.Equals(Store.A(u, "Name"), CStr(Actual), StringComparison.OrdinalIgnoreCase) And String.Equals(Store.A(u, "LoginName"), Value.Value, StringComparison.OrdinalIgnoreCase)))
                 Case Else
                     Throw New InvalidOperationException("Cannot complete this action." & vbCrLf & vbCrLf & "Please try again.")
             End Select

@@ -183,11 +183,7 @@ Namespace Microsoft.SharePoint
         ''' <summary>The web's users (User elements in the XML); a sub-web without any has the root web's.</summary>
         Public ReadOnly Property Users As SPUserCollection
             Get
-                Return S.Locked(Function()
-                    Dim W As XElement = R.Live()
-                    If Not W.Elements("User").Any() Then W = S.RootWeb()
-                    Return New SPUserCollection(W.Elements("User").Select(Function(e) New SPUser(Store.A(e, "LoginName"), If(Store.A(e, "Name"), Store.A(e, "LoginName")))).ToList())
-                End Function)
+                Return S.Locked(Function() New SPUserCollection(S.UsersOf(R.Live()).Select(Function(e) New SPUser(Store.A(e, "LoginName"), If(Store.A(e, "Name"), Store.A(e, "LoginName")))).ToList()))
             End Get
         End Property
 

@@ -148,6 +148,11 @@ Namespace Microsoft.SharePoint
             Return Doc.Root.Descendants().FirstOrDefault(Function(e) A(e, "Id") = Id)
         End Function
 
+        ''' <summary>The User elements of a web, or of the root web where it has none.</summary>
+        Friend Function UsersOf(ByVal Web As XElement) As IEnumerable(Of XElement)
+            Return If(Web.Elements("User").Any(), Web, RootWeb()).Elements("User")
+        End Function
+
         ''' <summary>In the tree and not in a recycle bin.</summary>
         Friend Function IsLive(ByVal El As XElement) As Boolean
             Return El IsNot Nothing AndAlso El.Document Is Doc AndAlso Not El.Ancestors("RecycleBin").Any()
