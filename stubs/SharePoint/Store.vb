@@ -535,11 +535,13 @@ Namespace Microsoft.SharePoint
             Return New Label With {.Major = CInt(Parts(0)), .Minor = If(Parts.Length > 1, CInt(Parts(1)), 0)}
         End Function
 
-        ''' <summary>Keeps the current bytes under the current label, before they change.</summary>
+        ''' <summary>Keeps the current bytes under the current label, before they change, with their Modified time.</summary>
         Friend Sub KeepBytes(ByVal El As XElement)
             Dim Dir As String = Path.Combine(VersionsDir, A(El, "Id"))
             Directory.CreateDirectory(Dir)
-            File.Copy(DiskPath(El), Path.Combine(Dir, GetLabel(El).ToString), True)
+            Dim Kept As String = Path.Combine(Dir, GetLabel(El).ToString)
+            File.Copy(DiskPath(El), Kept, True)
+            File.SetLastWriteTimeUtc(Kept, ToTime(A(El, "Modified")))
         End Sub
 
         ''' <summary>
@@ -555,7 +557,7 @@ Namespace Microsoft.SharePoint
                 Dim Kept As New FileInfo(Path.Combine(VersionsDir, A(El, "Id"), L.ToString))
                 If Not (BytesKept AndAlso Kept.Exists) Then KeepBytes(El)
                 Kept.Refresh()
-                El.Add(New XElement("Version", New XAttribute("Label", L.ToString), New XAttribute("Modified", A(El, "Modified")), New XAttribute("Length", Kept.Length)))
+                El.Add(New XElement("Version", New XAttribute("Label", L.ToString), New XAttribute("Modified", ToText(Kept.LastWriteTimeUtc)), New XAttribute("Length", Kept.Length)))
                 If Minor And MinorOn(List) Then
                     L.Minor += 1
                 Else
