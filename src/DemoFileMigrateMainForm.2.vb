@@ -17,6 +17,46 @@ Partial Friend Class DemoFileMigrateMainForm
     Private WithEvents PropertiesForm As PropertiesForm
 
     ''' <summary>
+    ''' Does nothing unless a live properties window exists and a file is selected. One file passes
+    ''' its Tag, and several pass an SPFile array.
+    ''' </summary>
+    Public Sub LoadProperties()
+        Try
+            If PropertiesForm Is Nothing OrElse PropertiesForm.IsDisposed Then
+                Exit Sub
+            End If
+            If ListViewMOSS.SelectedItems.Count = 0 Then
+                Exit Sub
+            End If
+            If ListViewMOSS.SelectedItems.Count = 1 Then
+                PropertiesForm.LoadProperties(ListViewMOSS.SelectedItems(0).Tag)
+            Else
+                Dim Objects(ListViewMOSS.SelectedItems.Count - 1) As SPFile
+                For X As Integer = 0 To ListViewMOSS.SelectedItems.Count - 1
+                    Objects(X) = ListViewMOSS.SelectedItems(X).Tag
+                Next
+                PropertiesForm.LoadProperties(Objects)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the properties window, making a new one when there is none or it was closed, and loads
+    ''' senderObject into it unless that is Nothing.
+    ''' </summary>
+    Public Sub SetupPropsForm(ByVal senderObject As Object)
+        If PropertiesForm Is Nothing OrElse PropertiesForm.IsDisposed Then
+            PropertiesForm = New PropertiesForm
+        End If
+        PropertiesForm.CheckBoxAdvTop.Checked = True
+        PropertiesForm.Show()
+        If Not senderObject Is Nothing Then
+            PropertiesForm.LoadProperties(senderObject)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Returns the cached site, opening it from the server box only when none is held. Passing True
     ''' drops the cached one so a changed server address is picked up.
     ''' </summary>

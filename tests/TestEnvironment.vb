@@ -1,14 +1,149 @@
+Imports System.IO
+Imports System.Threading
+
 ''' <summary>
-''' Points Mono's registry at a folder of the test run's own before the first registry use.
+''' What every test shares: the run's own registry, SharePoint store and PATH (set before the first
+''' registry use), one UI thread, and a timer on it that answers the modal windows the program opens.
 ''' </summary>
 Public Module TestEnvironment
-    Private Prepared As Boolean
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "valmera-tests-" & Guid.NewGuid.ToString("N"))
+    Private UiThread As Thread
+    Private ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private Answers As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
+    Private AnswerTimer As System.Windows.Forms.Timer
+
+    Sub New()
+        Directory.CreateDirectory(Root)
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"))
+        Environment.SetEnvironmentVariable("SHAREPOINT_STORE", Path.Combine(Root, "store"))
+        Dim Bin As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "bin"))
+        Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
 
     Public Sub Prepare()
-        If Prepared Then Return
-        Prepared = True
-        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "valmera-tests-" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(Dir)
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.Combine(Dir, "registry"))
     End Sub
+
+    ''' <summary>
+    ''' A new folder of the test's own under the run's folder.
+    ''' </summary>
+    Public Function NewFolder(ByVal Name As String) As String
+        Dim Dir As String = Path.Combine(Root, Name & "-" & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Directory.CreateDirectory(Dir)
+        Return Dir
+    End Function
+
+    ''' <summary>
+    ''' Runs Body on the UI thread that every test shares, and rethrows what it throws.
+    ''' </summary>
+    Public Sub OnUi(ByVal Body As Action)
+        If UiThread Is Nothing Then
+            UiThread = New Thread(Sub()
+                                      AnswerTimer = New System.Windows.Forms.Timer With {.Interval = 100}
+                                      AddHandler AnswerTimer.Tick, AddressOf AnswerTick
+                                      AnswerTimer.Start()
+                                      For Each Item As Action In Work.GetConsumingEnumerable
+                                          Item()
+                                      Next
+                                  End Sub)
+            UiThread.SetApartmentState(ApartmentState.STA)
+            UiThread.IsBackground = True
+            UiThread.Start()
+        End If
+        Dim Failure As Exception = Nothing
+        Dim Done As New ManualResetEventSlim
+        Work.Add(Sub()
+                     Try
+                         Body()
+                     Catch ex As Exception
+                         Failure = ex
+                     Finally
+                         Answers.Clear()
+                         Done.Set()
+                     End Try
+                 End Sub)
+        Done.Wait()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next open form that Match picks with Act, once.
+    ''' </summary>
+    Public Sub Answer(ByVal Match As Func(Of Form, Boolean), ByVal Act As Action(Of Form))
+        Answers.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(Match, Act))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next message box whose text contains Text by clicking Button.
+    ''' </summary>
+    Public Sub AnswerMessage(ByVal Text As String, ByVal Button As String)
+        Answer(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso AllText(f).Contains(Text), Sub(f) Click(f, Button))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next input box by typing Value and clicking OK.
+    ''' </summary>
+    Public Sub AnswerInput(ByVal Value As String)
+        Answer(Function(f) f.Controls.OfType(Of TextBox).Any AndAlso f.GetType.Assembly Is GetType(Microsoft.VisualBasic.Interaction).Assembly,
+               Sub(f)
+                   f.Controls.OfType(Of TextBox).First.Text = Value
+                   Click(f, "OK")
+               End Sub)
+    End Sub
+
+    Private Sub AnswerTick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Open As Form() = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToArray
+        For Each f As Form In Open
+            ' The About box opens at start and before every transfer: OK closes it.
+            If TypeOf f Is ValmeRa.AboutDemoForm Then
+                f.Close()
+                Continue For
+            End If
+            ' A finished transfer counts down before its status window closes: Cancel closes it now.
+            If TypeOf f Is ValmeRa.StatusForm AndAlso CType(f, ValmeRa.StatusForm).ButtonAdvCancel.Text.StartsWith("Closing") Then
+                CType(f, ValmeRa.StatusForm).ButtonAdvCancel.PerformClick()
+                Continue For
+            End If
+            For Each Pending In Answers.ToArray
+                If Pending.Key.Invoke(f) Then
+                    Answers.Remove(Pending)
+                    Pending.Value.Invoke(f)
+                    Exit For
+                End If
+            Next
+        Next
+    End Sub
+
+    Public Function AllText(ByVal Parent As Control) As String
+        Dim Text As String = Parent.Text
+        For Each Child As Control In Parent.Controls
+            Text &= " " & AllText(Child)
+        Next
+        Return Text
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button whose text (without its access key) is Text.
+    ''' </summary>
+    Public Sub Click(ByVal Parent As Control, ByVal Text As String)
+        For Each Child As Control In Parent.Controls
+            If TypeOf Child Is Button AndAlso Child.Text.Replace("&", "") = Text Then
+                CType(Child, Button).PerformClick()
+                Return
+            End If
+            Click(Child, Text)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Pumps messages until Condition holds; False after Seconds.
+    ''' </summary>
+    Public Function WaitFor(ByVal Condition As Func(Of Boolean), Optional ByVal Seconds As Integer = 30) As Boolean
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        Do Until Condition()
+            If Now > Until Then Return False
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
 End Module
