@@ -11,10 +11,18 @@ Public Module TestEnvironment
     Private ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
     Private Answers As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private AnswerTimer As System.Windows.Forms.Timer
+    Public AboutBoxesClosed As Integer
+    ''' <summary>
+    ''' The log and progress of the last status window, read as it closed.
+    ''' </summary>
+    Public StatusLog As String
+    Public StatusProgress As Integer
 
     Sub New()
         Directory.CreateDirectory(Root)
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"))
+        If Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH") Is Nothing Then
+            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"))
+        End If
         Environment.SetEnvironmentVariable("SHAREPOINT_STORE", Path.Combine(Root, "store"))
         Dim Bin As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "bin"))
         Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
@@ -83,7 +91,7 @@ Public Module TestEnvironment
     ''' Answers the next input box by typing Value and clicking OK.
     ''' </summary>
     Public Sub AnswerInput(ByVal Value As String)
-        Answer(Function(f) f.Controls.OfType(Of TextBox).Any AndAlso f.GetType.Assembly Is GetType(Microsoft.VisualBasic.Interaction).Assembly,
+        Answer(Function(f) f.GetType Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox).Any,
                Sub(f)
                    f.Controls.OfType(Of TextBox).First.Text = Value
                    Click(f, "OK")
@@ -95,11 +103,14 @@ Public Module TestEnvironment
         For Each f As Form In Open
             ' The About box opens at start and before every transfer: OK closes it.
             If TypeOf f Is ValmeRa.AboutDemoForm Then
-                f.Close()
+                AboutBoxesClosed += 1
+                Click(f, "OK")
                 Continue For
             End If
             ' A finished transfer counts down before its status window closes: Cancel closes it now.
             If TypeOf f Is ValmeRa.StatusForm AndAlso CType(f, ValmeRa.StatusForm).ButtonAdvCancel.Text.StartsWith("Closing") Then
+                StatusLog = CType(f, ValmeRa.StatusForm).TextBoxExt1.Text
+                StatusProgress = CType(f, ValmeRa.StatusForm).ProgressBarAdv1.Value
                 CType(f, ValmeRa.StatusForm).ButtonAdvCancel.PerformClick()
                 Continue For
             End If

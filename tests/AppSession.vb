@@ -1,0 +1,112 @@
+Imports System.IO
+Imports ValmeRa
+
+''' <summary>
+''' The main window as the program opens it, with the test's own local folder, SharePoint site
+''' (http://localhost in the run's store, with a library "Shared Documents") and program folders.
+''' Use it on the UI thread (TestEnvironment.OnUi).
+''' </summary>
+Friend Class AppSession
+    Public ReadOnly Form As DemoFileMigrateMainForm
+    Public ReadOnly Local As String
+    Public Shared ReadOnly Site As String = Path.Combine(Environment.GetEnvironmentVariable("SHAREPOINT_STORE"), "localhost")
+
+    Public Sub New()
+        Directory.CreateDirectory(Path.Combine(Site, "Shared Documents"))
+        Local = NewFolder("local")
+        Form = New DemoFileMigrateMainForm
+        Form.Show()
+        Assert.True(WaitFor(Function() Form.Visible))
+        ' The program keeps profiles, history and logs beside its executable: here, the test's own.
+        Dim AppFolder As String = NewFolder("app")
+        SharedModule.ProfileDir = Directory.CreateDirectory(Path.Combine(AppFolder, "Profiles")).FullName
+        SharedModule.HistoryDir = Directory.CreateDirectory(Path.Combine(AppFolder, "History")).FullName
+        SharedModule.ScheduleFile = Path.Combine(AppFolder, "Schedule.cfg")
+    End Sub
+
+    ''' <summary>
+    ''' Types the site address and presses Refresh.
+    ''' </summary>
+    Public Sub Connect(Optional ByVal Address As String = "http://localhost")
+        Form.TextBoxMOSSServer.Text = Address
+        Form.ButtonAdvRefreshMOSS.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Selects the node of the SharePoint tree reached by the texts of Path below the site node.
+    ''' </summary>
+    Public Function SelectMoss(ByVal ParamArray Path As String()) As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+        Dim Node As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = Form.TreeViewAdvMOSS.Nodes(0)
+        Form.TreeViewAdvMOSS.SelectedNode = Node
+        For Each Text As String In Path
+            Node = Node.Nodes.Cast(Of Syncfusion.Windows.Forms.Tools.TreeNodeAdv).First(Function(n) n.Text = Text)
+            Form.TreeViewAdvMOSS.SelectedNode = Node
+        Next
+        Return Node
+    End Function
+
+    ''' <summary>
+    ''' Puts a node for Folder on the local tree and selects it, as Add Path does.
+    ''' </summary>
+    Public Sub SelectLocal(ByVal Folder As String)
+        Dim Node As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv(Folder)
+        Node.Tag = Folder
+        Form.TreeViewAdvFiles.Nodes.Add(Node)
+        Form.TreeViewAdvFiles.SelectedNode = Node
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the menu item reached by the texts of Path (access keys left out).
+    ''' </summary>
+    Public Sub ClickMenu(ByVal ParamArray Path As String())
+        Dim Items As ToolStripItemCollection = Form.MainMenuStrip.Items
+        Dim Item As ToolStripMenuItem = Nothing
+        For Each Text As String In Path
+            Item = Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text.Replace("&", "") = Text)
+            Items = Item.DropDownItems
+        Next
+        Item.PerformClick()
+    End Sub
+
+    Public Function SharePointFile(ByVal ParamArray Parts As String()) As String
+        Return Path.Combine({Site}.Concat(Parts).ToArray)
+    End Function
+
+    ''' <summary>
+    ''' A new document library of the test's own in the site, with the settings given as attribute
+    ''' and value pairs of its List element in the stand-in's XML (EnableVersioning, True, ...).
+    ''' </summary>
+    Public Shared Function NewLibrary(ByVal Name As String, ByVal ParamArray Settings As String()) As String
+        Dim Title As String = Name & "-" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Directory.CreateDirectory(Path.Combine(Site, Title))
+        Dim Opened As New Microsoft.SharePoint.SPSite("http://localhost")
+        Dim Doc As XDocument = XDocument.Load(Site & ".xml")
+        Dim List As XElement = Doc.Descendants("List").First(Function(l) CStr(l.Attribute("Title")) = Title)
+        For I As Integer = 0 To Settings.Length - 1 Step 2
+            List.SetAttributeValue(Settings(I), Settings(I + 1))
+        Next
+        Doc.Save(Site & ".xml")
+        Return Title
+    End Function
+
+    ''' <summary>
+    ''' The file at a server-relative URL, read through a new connection to the site.
+    ''' </summary>
+    Public Shared Function SharePointItem(ByVal Url As String) As Microsoft.SharePoint.SPFile
+        Return New Microsoft.SharePoint.SPSite("http://localhost").RootWeb.GetFile(Url)
+    End Function
+
+    ''' <summary>
+    ''' Presses Start Copy and returns once the status window has closed.
+    ''' </summary>
+    Public Sub StartCopy()
+        Assert.True(Form.ButtonAdv1.Enabled)
+        Form.ButtonAdv1.PerformClick()
+    End Sub
+
+    Public Sub Close()
+        ' Closing the main window would end the process (its FormClosing runs End), so the test
+        ' hides it instead.
+        Form.Hide()
+    End Sub
+End Class
