@@ -24,7 +24,11 @@ Public Module TestEnvironment
             Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"))
         End If
         Environment.SetEnvironmentVariable("SHAREPOINT_STORE", Path.Combine(Root, "store"))
-        Dim Bin As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "bin"))
+        Dim Bin As String = Directory.CreateDirectory(Path.Combine(Root, "bin")).FullName
+        For Each Program As String In {"explorer", "IExplore"}
+            File.WriteAllText(Path.Combine(Bin, Program), "#!/bin/sh" & vbLf & "echo """ & Program & " $*"" >> """ & Path.Combine(Root, "launched.txt") & """" & vbLf)
+            Diagnostics.Process.Start("chmod", "+x """ & Path.Combine(Bin, Program) & """").WaitForExit()
+        Next
         Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
@@ -101,28 +105,42 @@ Public Module TestEnvironment
     Private Sub AnswerTick(ByVal sender As Object, ByVal e As EventArgs)
         Dim Open As Form() = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToArray
         For Each f As Form In Open
+            Dim Answered As Boolean = False
+            For Each Pending In Answers.ToArray
+                If Pending.Key.Invoke(f) Then
+                    Answers.Remove(Pending)
+                    Pending.Value.Invoke(f)
+                    Answered = True
+                    Exit For
+                End If
+            Next
+            If Answered Then Continue For
             ' The About box opens at start and before every transfer: OK closes it.
             If TypeOf f Is ValmeRa.AboutDemoForm Then
                 AboutBoxesClosed += 1
                 Click(f, "OK")
-                Continue For
             End If
             ' A finished transfer counts down before its status window closes: Cancel closes it now.
             If TypeOf f Is ValmeRa.StatusForm AndAlso CType(f, ValmeRa.StatusForm).ButtonAdvCancel.Text.StartsWith("Closing") Then
                 StatusLog = CType(f, ValmeRa.StatusForm).TextBoxExt1.Text
                 StatusProgress = CType(f, ValmeRa.StatusForm).ProgressBarAdv1.Value
                 CType(f, ValmeRa.StatusForm).ButtonAdvCancel.PerformClick()
-                Continue For
             End If
-            For Each Pending In Answers.ToArray
-                If Pending.Key.Invoke(f) Then
-                    Answers.Remove(Pending)
-                    Pending.Value.Invoke(f)
-                    Exit For
-                End If
-            Next
         Next
     End Sub
+
+    ''' <summary>
+    ''' The addresses handed to explorer and IExplore since the last call: the test run puts
+    ''' programs of those names first on the PATH that write them down.
+    ''' </summary>
+    Public Function Launched() As String
+        Dim Record As String = Path.Combine(Root, "launched.txt")
+        WaitFor(Function() File.Exists(Record), 5)
+        Thread.Sleep(300)
+        Dim Text As String = If(File.Exists(Record), File.ReadAllText(Record), "")
+        File.Delete(Record)
+        Return Text
+    End Function
 
     Public Function AllText(ByVal Parent As Control) As String
         Dim Text As String = Parent.Text
