@@ -192,7 +192,7 @@ Partial Class DemoFileMigrateMainForm
         LoadMOSSNodeIntoFolderListView()
     End Sub
 
-    Private Sub ButtonAdvRefreshMOSS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdvRefreshMOSS.Click
+    Private Sub ButtonAdvRefreshMOSS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdvRefreshMOSS.Click, TextBoxMOSSServer.DoubleClick
         ToggleBusy()
         Try
             LoadMOSS()

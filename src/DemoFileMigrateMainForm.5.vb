@@ -100,13 +100,13 @@ Partial Friend Class DemoFileMigrateMainForm
             Dim library As SPDocumentLibrary = Nothing
             SelectedNode = CType(TreeViewAdvMOSS.SelectedNode, TreeNodeAdv)
             If SelectedNode Is Nothing Then
-                Exit Sub
+                Exit Try
             End If
 
             ' Picture libraries pass this test because SPPictureLibrary derives from
             ' SPDocumentLibrary.
             If Not (TypeOf SelectedNode.Tag Is SPDocumentLibrary Or TypeOf SelectedNode.Tag Is SPFolder) Then
-                Exit Sub
+                Exit Try
             End If
 
             If TypeOf SelectedNode.Tag Is SPDocumentLibrary Or TypeOf SelectedNode.Tag Is SPPictureLibrary Then

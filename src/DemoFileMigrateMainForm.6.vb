@@ -57,7 +57,7 @@ Partial Friend Class DemoFileMigrateMainForm
                                 ' copy into its RootFolder.
                                 Dim listGUID As Guid = spWeb.Lists.Add(MapBadChars(CurrentDirectory.Name), CurrentDirectory.Name, SPListTemplateType.DocumentLibrary)
                                 'build a new list or doc lib and pass the instance to a new startcopy
-                                StartCopy(CurrentDirectory.FullName, spWeb.GetListsOfType(SPBaseType.DocumentLibrary)(listGUID).RootFolder, TextBoxMOSSServer.Text, IIf(e.Effect = DragDropEffects.Move, True, False))
+                                StartCopy(CurrentDirectory.FullName, spWeb.GetListsOfType(SPBaseType.DocumentLibrary)(listGUID).RootFolder, TextBoxMOSSServer.Text, Nothing, IIf(e.Effect = DragDropEffects.Move, True, False))
                             End If
                         Next
                     ElseIf TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPDocumentLibrary Then
@@ -106,7 +106,7 @@ Partial Friend Class DemoFileMigrateMainForm
     End Sub
 
     Private Sub ListViewMOSS_DragOver(ByVal sender As Object, _
-      ByVal e As DragEventArgs) Handles ListViewMOSS.DragOver
+      ByVal e As DragEventArgs) Handles ListViewMOSS.DragOver, ToolStripLabelMOSSPath.DragOver
 
         If e.Data.GetDataPresent(DataFormats.FileDrop) AndAlso (TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPFolder Or TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPDocumentLibrary) Then
             ' KeyState 9 is the left mouse button (1) plus Ctrl (8). Any other mix, such as 13
@@ -423,7 +423,8 @@ Partial Friend Class DemoFileMigrateMainForm
             ' the loop above.
             If ListViewMOSS.SelectedItems.Count > 1 Then Return
 
-            If file1.Item.ModerationInformation.Status <> SPModerationStatusType.Approved Then
+            ' ModerationInformation is Nothing in a library without content approval.
+            If file1.Item.ModerationInformation IsNot Nothing AndAlso file1.Item.ModerationInformation.Status <> SPModerationStatusType.Approved Then
                 ApproveToolStripMenuItem.Enabled = True
             Else
                 ApproveToolStripMenuItem.Enabled = False

@@ -141,6 +141,14 @@ Partial Class DemoFileMigrateMainForm
         End Try
     End Sub
 
+    Private Sub IconViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IconViewToolStripMenuItem.Click
+        ListViewMOSS.View = View.LargeIcon
+    End Sub
+
+    Private Sub DetailViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DetailViewToolStripMenuItem.Click
+        ListViewMOSS.View = View.Details
+    End Sub
+
     Private Sub VersionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VersionsToolStripMenuItem.Click
 
     End Sub
@@ -174,7 +182,7 @@ Partial Class DemoFileMigrateMainForm
     ''' carries over. The Tags set here are the targets the click handlers read from sender.Tag.
     ''' </summary>
     Private Sub ContextMenuStripExMossTree_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripExMossTree.Opening
-        NewFolderToolStripMenuItem.Enabled = False
+        FolderToolStripMenuItem.Enabled = False
         DocumentLibraryToolStripMenuItem.Enabled = False
         PhotoLibraryToolStripMenuItem.Enabled = False
         ApproveAllToolStripMenuItem.Enabled = False
@@ -196,10 +204,10 @@ Partial Class DemoFileMigrateMainForm
                 EmptyRecycleBinToolStripMenuItem.Tag = TreeViewAdvMOSS.SelectedNode.Tag
             End If
             If TypeOf (TreeViewAdvMOSS.SelectedNode.Tag) Is SPDocumentLibrary Or TypeOf (TreeViewAdvMOSS.SelectedNode.Tag) Is SPFolder Then
-                NewFolderToolStripMenuItem.Enabled = True
+                FolderToolStripMenuItem.Enabled = True
                 ' The node itself is stored here; FolderToolStripMenuItem_Click adds the new child
                 ' under it.
-                NewFolderToolStripMenuItem.Tag = TreeViewAdvMOSS.SelectedNode
+                FolderToolStripMenuItem.Tag = TreeViewAdvMOSS.SelectedNode
             End If
         Catch ex As Exception
 
@@ -406,8 +414,8 @@ Partial Class DemoFileMigrateMainForm
             Dim NewNode As New TreeNodeAdv("New Folder")
             NewNode.Tag = Nothing
             NewNode.LeftImageIndices = New Integer() {18}
-            CType(NewFolderToolStripMenuItem.Tag, TreeNodeAdv).Nodes.Add(NewNode)
-            CType(NewFolderToolStripMenuItem.Tag, TreeNodeAdv).Expand()
+            CType(FolderToolStripMenuItem.Tag, TreeNodeAdv).Nodes.Add(NewNode)
+            CType(FolderToolStripMenuItem.Tag, TreeNodeAdv).Expand()
             TreeViewAdvMOSS.BeginEdit(NewNode)
         Catch ex As Exception
 
@@ -415,6 +423,30 @@ Partial Class DemoFileMigrateMainForm
 
     End Sub
 
+
+    ''' <summary>
+    ''' Starts editing the selected node's label; TreeViewAdvMOSS_NodeEditorValidated renames it.
+    ''' </summary>
+    Private Sub RenameToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameToolStripMenuItem2.Click
+        Try
+            TreeViewAdvMOSS.BeginEdit(TreeViewAdvMOSS.SelectedNode)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub EmptyRecycleBinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmptyRecycleBinToolStripMenuItem.Click
+        Try
+            ' The menu's Opening handler put the web in Tag.
+            RunMOSSAction("EmptyRecycle", New Object() {CType(sender.Tag, SPWeb).ID}, False)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub EmptyAllSiteRecycleBinsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmptyAllSiteRecycleBinsToolStripMenuItem.Click
+        RunMOSSAction("ClearRecycleBinAllWebs", Nothing, False)
+    End Sub
 
     Private Sub TreeViewAdvMOSS_NodeEditorValidating(ByVal sender As Object, ByVal e As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCancelableEditEventArgs) Handles TreeViewAdvMOSS.NodeEditorValidating
 

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Drawing
 Imports ValmeRa
 
 ''' <summary>
@@ -37,6 +38,7 @@ Friend Class AppSession
     ''' </summary>
     Public Function SelectMoss(ByVal ParamArray Path As String()) As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
         Dim Node As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = Form.TreeViewAdvMOSS.Nodes(0)
+        Form.TreeViewAdvMOSS.SelectedNode = Nothing
         Form.TreeViewAdvMOSS.SelectedNode = Node
         For Each Text As String In Path
             Node = Node.Nodes.Cast(Of Syncfusion.Windows.Forms.Tools.TreeNodeAdv).First(Function(n) n.Text = Text)
@@ -102,6 +104,47 @@ Friend Class AppSession
     Public Sub StartCopy()
         Assert.True(Form.ButtonAdv1.Enabled)
         Form.ButtonAdv1.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Calls a control's protected On... method, as the control does when the event happens.
+    ''' </summary>
+    Public Shared Sub Raise(ByVal Target As Object, ByVal Method As String, ByVal Args As EventArgs)
+        Target.GetType.GetMethod(Method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(Target, {Args})
+    End Sub
+
+    ''' <summary>
+    ''' Drops Data on Target as a drag with the left button does, or a Ctrl-drag (a move).
+    ''' </summary>
+    Public Shared Sub Drop(ByVal Target As Control, ByVal Data As DataObject, Optional ByVal Move As Boolean = False)
+        Raise(Target, "OnDragDrop", New DragEventArgs(Data, If(Move, 9, 1), 0, 0, DragDropEffects.All, If(Move, DragDropEffects.Move, DragDropEffects.Copy)))
+    End Sub
+
+    ''' <summary>
+    ''' Drags the SharePoint tree's node Source over the middle of Target and drops it there.
+    ''' </summary>
+    Public Sub DropNode(ByVal Source As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, ByVal Target As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, Optional ByVal Move As Boolean = False)
+        Dim Tree As Control = Form.TreeViewAdvMOSS
+        Target.EnsureVisible()
+        Dim At As Point = Tree.PointToScreen(New Point(Target.Bounds.Left + 5, Target.Bounds.Top + Target.Bounds.Height \ 2))
+        Dim Data As New DataObject(Source)
+        Raise(Tree, "OnDragOver", New DragEventArgs(Data, If(Move, 9, 1), At.X, At.Y, DragDropEffects.All, DragDropEffects.None))
+        Raise(Tree, "OnDragDrop", New DragEventArgs(Data, If(Move, 9, 1), At.X, At.Y, DragDropEffects.All, If(Move, DragDropEffects.Move, DragDropEffects.Copy)))
+    End Sub
+
+    ''' <summary>
+    ''' Types Label into the label editor open on Node and ends the edit with it.
+    ''' </summary>
+    Public Shared Sub EditLabel(ByVal Tree As Control, ByVal Node As TreeNode, ByVal Label As String)
+        Tree.Controls.OfType(Of TextBox).Single.Text = Label
+        Node.EndEdit(False)
+    End Sub
+
+    ''' <summary>
+    ''' Opens a context menu as a right click does: its Opening handler runs.
+    ''' </summary>
+    Public Shared Sub OpenMenu(ByVal Menu As ContextMenuStrip)
+        Raise(Menu, "OnOpening", New System.ComponentModel.CancelEventArgs)
     End Sub
 
     Public Sub Close()

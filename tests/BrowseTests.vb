@@ -7,12 +7,13 @@ Public Class BrowseTests
     End Sub
 
     <Fact>
-    Public Sub RefreshFillsTheTreeWithWebsAndLibrariesAndAWrongAddressLeavesItEmpty()
+    Public Sub RefreshOrADoubleClickFillsTheTreeWithWebsAndLibrariesAndAWrongAddressLeavesItEmpty()
         OnUi(Sub()
                  Dim App As New AppSession
                  App.Connect("http://nosuchsite")
                  Assert.Equal(0, App.Form.TreeViewAdvMOSS.Nodes.Count)
-                 App.Connect()
+                 App.Form.TextBoxMOSSServer.Text = "http://localhost"
+                 AppSession.Raise(App.Form.TextBoxMOSSServer, "OnDoubleClick", EventArgs.Empty)
                  Dim Root = App.Form.TreeViewAdvMOSS.Nodes(0)
                  Assert.Equal("http://localhost", Root.Text)
                  Assert.IsAssignableFrom(Of SPWeb)(Root.Tag)

@@ -5,13 +5,6 @@ Public Class CopyTests
         Prepare()
     End Sub
 
-    Private Shared Function Write(ByVal Folder As String, ByVal Name As String, Optional ByVal Modified As Date = Nothing, Optional ByVal Size As Integer = 10) As String
-        Dim FilePath As String = Path.Combine(Folder, Name)
-        Directory.CreateDirectory(Path.GetDirectoryName(FilePath))
-        File.WriteAllBytes(FilePath, Enumerable.Repeat(CByte(65), Size).ToArray)
-        If Modified <> Nothing Then File.SetLastWriteTime(FilePath, Modified)
-        Return FilePath
-    End Function
 
     <Fact>
     Public Sub CopiesALocalFolderIntoALibraryUnderATopFolderWithDatesOriginalPathAndFileTypes()
@@ -19,10 +12,10 @@ Public Class CopyTests
                  Dim App As New AppSession
                  Dim Library As String = AppSession.NewLibrary("Copy")
                  Dim Source As String = Path.Combine(App.Local, "Reports")
-                 Write(Source, "a.doc", #1/2/2020 10:00:00 AM#)
-                 Write(Source, "B.DOC")
-                 Write(Source, "c.txt")
-                 Write(Source, Path.Combine("sub", "d.doc"))
+                 WriteFile(Source, "a.doc", #1/2/2020 10:00:00 AM#)
+                 WriteFile(Source, "B.DOC")
+                 WriteFile(Source, "c.txt")
+                 WriteFile(Source, Path.Combine("sub", "d.doc"))
                  App.SelectLocal(Source)
                  App.Connect()
                  App.SelectMoss(Library)
@@ -53,7 +46,7 @@ Public Class CopyTests
                  Dim App As New AppSession
                  Dim Library As String = AppSession.NewLibrary("Exists", "EnableVersioning", "True")
                  Dim Source As String = Path.Combine(App.Local, "Exists")
-                 Dim A As String = Write(Source, "a.doc", #3/4/2021 9:00:00 AM#)
+                 Dim A As String = WriteFile(Source, "a.doc", #3/4/2021 9:00:00 AM#)
                  App.SelectLocal(Source)
                  App.Connect()
                  App.SelectMoss(Library)
@@ -85,9 +78,9 @@ Public Class CopyTests
                  Dim App As New AppSession
                  Dim Library As String = AppSession.NewLibrary("Filter")
                  Dim Source As String = Path.Combine(App.Local, "Filter")
-                 Dim Kept As String = Write(Source, "in.doc", #6/1/2022#)
-                 Dim Old As String = Write(Source, "old.doc", #6/1/2019#)
-                 Dim Big As String = Write(Source, "big.doc", #6/1/2022#, 2 * 1024 * 1024 + 1)
+                 Dim Kept As String = WriteFile(Source, "in.doc", #6/1/2022#)
+                 Dim Old As String = WriteFile(Source, "old.doc", #6/1/2019#)
+                 Dim Big As String = WriteFile(Source, "big.doc", #6/1/2022#, 2 * 1024 * 1024 + 1)
                  App.SelectLocal(Source)
                  App.Connect()
                  App.SelectMoss(Library)
@@ -116,8 +109,8 @@ Public Class CopyTests
                  Dim App As New AppSession
                  Dim Library As String = AppSession.NewLibrary("Approve", "ForceCheckout", "True", "EnableModeration", "True")
                  Dim Source As String = Path.Combine(App.Local, "Approve")
-                 Write(Source, "a.doc")
-                 Write(Source, Path.Combine("sub", "b.doc"))
+                 WriteFile(Source, "a.doc")
+                 WriteFile(Source, Path.Combine("sub", "b.doc"))
                  App.SelectLocal(Source)
                  App.Connect()
                  App.SelectMoss(Library)
@@ -145,7 +138,7 @@ Public Class CopyTests
                  Dim Target As String = Path.Combine(AppSession.Site, Library)
                  Dim Source As String = Path.Combine(App.Local, "Pause")
                  For I As Integer = 1 To 30
-                     Write(Source, "f" & I & ".doc")
+                     WriteFile(Source, "f" & I & ".doc")
                  Next
                  App.SelectLocal(Source)
                  App.Connect()
@@ -171,7 +164,7 @@ Public Class CopyTests
 
                  Dim Second As String = Path.Combine(App.Local, "Cancel")
                  For I As Integer = 1 To 30
-                     Write(Second, "g" & I & ".doc")
+                     WriteFile(Second, "g" & I & ".doc")
                  Next
                  App.SelectLocal(Second)
                  App.SelectMoss(Library)
@@ -188,9 +181,9 @@ Public Class CopyTests
         OnUi(Sub()
                  Dim App As New AppSession
                  Dim Library As String = AppSession.NewLibrary("Back")
-                 Write(Path.Combine(AppSession.Site, Library), "a.DOC", #5/6/2021 8:00:00 AM#)
-                 Write(Path.Combine(AppSession.Site, Library), "c.txt")
-                 Write(Path.Combine(AppSession.Site, Library), Path.Combine("sub", "b.doc"))
+                 WriteFile(Path.Combine(AppSession.Site, Library), "a.DOC", #5/6/2021 8:00:00 AM#)
+                 WriteFile(Path.Combine(AppSession.Site, Library), "c.txt")
+                 WriteFile(Path.Combine(AppSession.Site, Library), Path.Combine("sub", "b.doc"))
                  App.SelectLocal(App.Local)
                  App.Connect()
                  App.SelectMoss(Library)

@@ -1,6 +1,8 @@
 Imports System.IO
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' What every test shares: the run's own registry, SharePoint store and PATH (set before the first
 ''' registry use), one UI thread, and a timer on it that answers the modal windows the program opens.
@@ -73,7 +75,8 @@ Public Module TestEnvironment
                          Done.Set()
                      End Try
                  End Sub)
-        Done.Wait()
+        ' A window left open that no answer closes would block the UI thread for good.
+        If Not Done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread is blocked, most likely by an open modal window.")
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 
@@ -88,7 +91,7 @@ Public Module TestEnvironment
     ''' Answers the next message box whose text contains Text by clicking Button.
     ''' </summary>
     Public Sub AnswerMessage(ByVal Text As String, ByVal Button As String)
-        Answer(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso AllText(f).Contains(Text), Sub(f) Click(f, Button))
+        Answer(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).Contains(Text), Sub(f) Click(f, Button))
     End Sub
 
     ''' <summary>
@@ -140,6 +143,15 @@ Public Module TestEnvironment
         Dim Text As String = If(File.Exists(Record), File.ReadAllText(Record), "")
         File.Delete(Record)
         Return Text
+    End Function
+
+    ' A file of Size bytes at Folder/Name, last written at Modified when that is given.
+    Public Function WriteFile(ByVal Folder As String, ByVal Name As String, Optional ByVal Modified As Date = Nothing, Optional ByVal Size As Integer = 10) As String
+        Dim FilePath As String = Path.Combine(Folder, Name)
+        Directory.CreateDirectory(Path.GetDirectoryName(FilePath))
+        File.WriteAllBytes(FilePath, Enumerable.Repeat(CByte(65), Size).ToArray)
+        If Modified <> Nothing Then File.SetLastWriteTime(FilePath, Modified)
+        Return FilePath
     End Function
 
     Public Function AllText(ByVal Parent As Control) As String
