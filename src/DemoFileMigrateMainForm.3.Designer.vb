@@ -1068,7 +1068,7 @@ Partial Friend Class DemoFileMigrateMainForm
         Me.Bar1.BarName = "MainForm"
         Me.Bar1.BarStyle = CType(27, Syncfusion.Windows.Forms.Tools.XPMenus.BarStyle)
         Me.Bar1.Caption = "MainForm"
-        Me.Bar1.Items.AddRange(New Syncfusion.Windows.Forms.Tools.XPMenus.BarItem() {Me.ParentBarItem3, Me.ParentBarItem6})
+        Me.Bar1.Items.AddRange(New Syncfusion.Windows.Forms.Tools.XPMenus.BarItem() {Me.ParentBarItem3, Me.ParentBarItem2, Me.ParentBarItem6})
         Me.Bar1.Manager = Me.MainFrameBarManager1
         'ParentBarItem3
         Me.ParentBarItem3.CategoryIndex = 0

@@ -330,6 +330,61 @@ Partial Class DemoFileMigrateMainForm
     End Sub
 
 
+    ''' <summary>
+    ''' Opens the search over the selected web, library or folder. TreeViewAdvMOSS_AfterSelect1 keeps
+    ''' an open search in step with the selection.
+    ''' </summary>
+    Private Sub BarItemSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemSearch.Click
+        If SearchForm Is Nothing OrElse SearchForm.IsDisposed Then
+            SearchForm = New SearchForm
+        End If
+        SearchForm.ClassSettings = SetupMOSSConfig()
+        SearchForm.Show()
+        Try
+            SearchForm.LoadProperties(TreeViewAdvMOSS.SelectedNode.Tag)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub PropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropertiesToolStripMenuItem.Click
+        Try
+            SetupPropsForm(TreeViewAdvMOSS.SelectedNode.Tag)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub PropertiesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropertiesToolStripMenuItem1.Click
+        SetupPropsForm(Nothing)
+        LoadProperties()
+    End Sub
+
+    Private Sub ListViewMOSS_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewMOSS.MouseUp
+        LoadProperties()
+    End Sub
+
+    ''' <summary>
+    ''' Only single selections are handled here. MouseUp and KeyUp reload for several files.
+    ''' </summary>
+    Private Sub ListViewMOSS_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewMOSS.SelectedIndexChanged
+        If ListViewMOSS.SelectedItems.Count = 1 Then
+            LoadProperties()
+        End If
+    End Sub
+
+    Private Sub BarItemScheduler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemScheduler.Click
+        Schedulerform.ShowDialog()
+    End Sub
+
+    Private Sub BarItemStartScheduler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemStartScheduler.Click
+        Schedulerform.Start()
+    End Sub
+
+    Private Sub BarItemStopScheduler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemStopScheduler.Click
+        Schedulerform.[Stop]()
+    End Sub
+
     Private Sub BarItemAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemAbout.Click
         If About Is Nothing Then
             About = New AboutDemoForm

@@ -567,10 +567,12 @@ Friend Class SearchForm
             End If
 
             ' CAML <And> takes exactly two conditions, so the <And> tags opened above nest the
-            ' clauses in pairs. With three clauses A, B, C the text becomes <And><And>A B</And>
-            ' C</And>. With two it is <And>A B</And>, and a single clause stands alone.
+            ' clauses, each one after the first closing one of them. With four clauses A, B, C, D
+            ' the text becomes <And><And><And>A B</And> C</And> D</And>. With two it is
+            ' <And>A B</And>, and a single clause stands alone.
             For x As Integer = 0 To ValueList.Count - 1 Step 2
                 Query.Query += vbCrLf & ValueList(x) & vbCrLf
+                If x > 0 Then Query.Query += "</And>"
 
 
                 If x + 1 > ValueList.Count - 1 Then
@@ -587,11 +589,6 @@ Friend Class SearchForm
 
             Query.Query += vbCrLf
             Query.Query += vbCrLf
-            ' With an odd count above one, the last clause was written without a partner inside
-            ' the loop. This closes the outer <And> that wraps it.
-            If ValueList.Count Mod 2 <> 0 AndAlso ValueList.Count > 1 Then
-                Query.Query += "</And>"
-            End If
             Query.Query += "</Where>"
             Query.Query += vbCrLf
             ' For a web selection this is Nothing, so each library is queried from its own root
@@ -857,7 +854,7 @@ Friend Class SearchForm
             For Each file As SPFile In List
                 ParentFolder = file.ParentFolder
                 ' Each zip is passed together with the folder that holds it.
-                RunMOSSAction("ExtractFile", New Object() {file, ParentFolder}, ClassSettings.Overwrite)
+                RunMOSSAction("ExtractFile", New Object() {New ArrayList(New SPFile() {file}), ParentFolder}, ClassSettings.Overwrite)
             Next
 
         Catch ex As Exception
@@ -876,6 +873,7 @@ Friend Class SearchForm
         Dim ActionProperties As New Hashtable
         ActionProperties.Add("Method", Method)
         ActionProperties.Add("MethodValues", MethodValues)
+        If StatusForm.MossClass Is Nothing Then StatusForm.MossClass = New MOSSSyncClass
         StatusForm.MossClass.ClassSetting = ClassSetting
         StatusForm.MossClass.ClassSetting.ActionProperties = ActionProperties
         StatusForm.Show()

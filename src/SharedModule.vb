@@ -391,21 +391,24 @@ Module SharedModule
     ''' <summary>
     ''' Sets the content type named under "ContentType" and every other field of the table, keyed by
     ''' internal name, then saves the item. Several values (an ArrayList) are stored as ";#a;#b;#".
-    ''' A field the item does not have is skipped.
+    ''' A field the item does not have is skipped, and so is a folder without an item (Forms).
     ''' </summary>
     Public Sub UpdateMetaData(ByVal Item As Microsoft.SharePoint.SPListItem, ByVal Properties As Hashtable)
-        For Each Key As String In Properties.Keys
-            Try
-                If Key = "ContentType" Then
-                    Item("ContentTypeId") = Item.ParentList.ContentTypes(CStr(Properties(Key))).Id
-                ElseIf TypeOf Properties(Key) Is ArrayList Then
-                    Item(Key) = ";#" & String.Join(";#", CType(CType(Properties(Key), ArrayList).ToArray(GetType(String)), String())) & ";#"
-                Else
-                    Item(Key) = Properties(Key)
-                End If
-            Catch ex As Exception
-            End Try
-        Next
-        Item.Update()
+        Try
+            For Each Key As String In Properties.Keys
+                Try
+                    If Key = "ContentType" Then
+                        Item("ContentTypeId") = Item.ParentList.ContentTypes(CStr(Properties(Key))).Id
+                    ElseIf TypeOf Properties(Key) Is ArrayList Then
+                        Item(Key) = ";#" & String.Join(";#", CType(CType(Properties(Key), ArrayList).ToArray(GetType(String)), String())) & ";#"
+                    Else
+                        Item(Key) = Properties(Key)
+                    End If
+                Catch ex As Exception
+                End Try
+            Next
+            Item.Update()
+        Catch ex As Exception
+        End Try
     End Sub
 End Module

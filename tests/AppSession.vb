@@ -147,6 +147,43 @@ Friend Class AppSession
         Raise(Menu, "OnOpening", New System.ComponentModel.CancelEventArgs)
     End Sub
 
+    ''' <summary>
+    ''' A new library with the content type Contract (Name, Title, Colour a Choice, Reviewed a
+    ''' Boolean, Tags a MultiChoice, Owner a User, Customer a Lookup on the titles of the files in a
+    ''' second new library, which holds one file titled Acme).
+    ''' </summary>
+    Public Shared Function NewContractLibrary(ByVal ParamArray Settings As String()) As String
+        Dim Customers As String = NewLibrary("Customers")
+        Dim Opened As New Microsoft.SharePoint.SPSite("http://localhost")
+        Dim Acme = Opened.RootWeb.GetFolder("/" & Customers).Files.Add("/" & Customers & "/acme.doc", New Byte() {1})
+        Acme.Item("Title") = "Acme"
+        Acme.Item.Update()
+        Dim Title As String = NewLibrary("Contracts", Settings)
+        Dim Doc As XDocument = XDocument.Load(Site & ".xml")
+        Dim List As XElement = Doc.Descendants("List").First(Function(l) CStr(l.Attribute("Title")) = Title)
+        List.Add(XElement.Parse("<Field Name='Colour' DisplayName='Colour' Type='Choice'><Choice>Red</Choice><Choice>Blue</Choice></Field>"),
+                 XElement.Parse("<Field Name='Reviewed' DisplayName='Reviewed' Type='Boolean'/>"),
+                 XElement.Parse("<Field Name='Tags' DisplayName='Tags' Type='MultiChoice'><Choice>Legal</Choice><Choice>Sales</Choice></Field>"),
+                 XElement.Parse("<Field Name='Owner' DisplayName='Owner' Type='User'/>"),
+                 XElement.Parse("<Field Name='Customer' DisplayName='Customer' Type='Lookup' List='" & Customers & "' ShowField='Title'/>"),
+                 XElement.Parse("<ContentType Name='Contract' DisplayFormTemplateName='DocumentLibraryForm'>" & String.Concat({"FileLeafRef", "Title", "Colour", "Reviewed", "Tags", "Owner", "Customer"}.Select(Function(f) "<FieldRef Name='" & f & "'/>")) & "</ContentType>"))
+        Doc.Save(Site & ".xml")
+        Return Title
+    End Function
+
+    ''' <summary>
+    ''' Adds a file of the Contract type with the given field values (internal name, value pairs).
+    ''' </summary>
+    Public Shared Sub AddContract(ByVal Url As String, ByVal ParamArray Fields As String())
+        Dim Opened As New Microsoft.SharePoint.SPSite("http://localhost")
+        Dim Added = Opened.RootWeb.GetFolder(Url.Substring(0, Url.LastIndexOf("/"))).Files.Add(Url, New Byte() {1, 2, 3})
+        Added.Item("ContentTypeId") = Added.Item.ParentList.ContentTypes("Contract").Id
+        For I As Integer = 0 To Fields.Length - 1 Step 2
+            Added.Item(Fields(I)) = Fields(I + 1)
+        Next
+        Added.Item.Update()
+    End Sub
+
     Public Sub Close()
         ' Closing the main window would end the process (its FormClosing runs End), so the test
         ' hides it instead.
