@@ -22,6 +22,12 @@ Public Module TestEnvironment
 
     Sub New()
         Directory.CreateDirectory(Root)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                            Try
+                                                                Directory.Delete(Root, True)
+                                                            Catch ex As Exception
+                                                            End Try
+                                                        End Sub
         If Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH") Is Nothing Then
             Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Root, "registry"))
         End If
