@@ -247,6 +247,7 @@ Partial Friend Class DemoFileMigrateMainForm
                                 End If
                                 ' The web node is reloaded so the new library shows in the tree.
                                 DestNode.Nodes.Clear()
+                                PopulateDocLibs(DestWeb, DestNode)
                                 PopulateTree(DestWeb, DestNode)
                                 TreeViewAdvMOSS.SelectedNode = DestNode
                             Catch ex As Exception
@@ -306,6 +307,7 @@ Partial Friend Class DemoFileMigrateMainForm
                         DestNode.Nodes.Clear()
                         ' The tree is reloaded before the copy so the new library is visible while
                         ' a large copy runs.
+                        PopulateDocLibs(DestWeb, DestNode)
                         PopulateTree(DestWeb, DestNode)
                         'refresh parent node
                         TreeViewAdvMOSS.SelectedNode = DestNode

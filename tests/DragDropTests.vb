@@ -83,6 +83,9 @@ Public Class DragDropTests
                  WriteFile(Path.Combine(AppSession.Site, Source, Folder), "x.doc")
                  WriteFile(Path.Combine(AppSession.Site, Source, "Moving"), "y.doc")
                  Directory.CreateDirectory(Path.Combine(AppSession.Site, Target, "G"))
+                 Dim Doc As XDocument = XDocument.Load(AppSession.Site & ".xml")
+                 Doc.Root.Element("Web").Add(New XElement("Web", New XAttribute("Name", "web" & Folder), New XAttribute("Title", "Sub")))
+                 Doc.Save(AppSession.Site & ".xml")
                  App.Connect()
                  Dim Web = App.SelectMoss()
                  Dim FromNode = App.SelectMoss(Source)
@@ -103,6 +106,9 @@ Public Class DragDropTests
 
                  App.DropNode(App.SelectMoss(Target), App.SelectMoss(Source, Folder))
                  Assert.True(InStore(Source, Folder, "G", "y.doc"))
+
+                 App.DropNode(App.SelectMoss(Target), App.SelectMoss("web" & Folder))
+                 Assert.True(InStore("web" & Folder, Target, "x.doc"))
                  App.Close()
              End Sub)
     End Sub
