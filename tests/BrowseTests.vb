@@ -2,10 +2,6 @@ Imports System.IO
 Imports Microsoft.SharePoint
 
 Public Class BrowseTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     <Fact>
     Public Sub RefreshOrADoubleClickFillsTheTreeWithWebsAndLibrariesAndAWrongAddressLeavesItEmpty()
         OnUi(Sub()

@@ -1,10 +1,6 @@
 Imports System.IO
 
 Public Class CopyTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
 
     <Fact>
     Public Sub CopiesALocalFolderIntoALibraryUnderATopFolderWithDatesOriginalPathAndFileTypes()

@@ -1,10 +1,6 @@
 Imports System.IO
 
 Public Class DragDropTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Shared Function InStore(ByVal ParamArray Parts As String()) As Boolean
         Return File.Exists(Path.Combine({AppSession.Site}.Concat(Parts).ToArray))
     End Function

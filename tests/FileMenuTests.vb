@@ -5,10 +5,6 @@ Imports Microsoft.SharePoint
 ''' The SharePoint file list's menu and keys.
 ''' </summary>
 Public Class FileMenuTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Shared Function Zip(ByVal ParamArray Names As String()) As Byte()
         Dim Buffer As New MemoryStream
         Using Writer As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(Buffer)

@@ -1,10 +1,6 @@
 Imports System.IO
 
 Public Class LocalTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     <Fact>
     Public Sub TheLocalTreeMakesRenamesAndDeletesFolders()
         OnUi(Sub()

@@ -8,7 +8,7 @@ Public Module Program
                      Dim App As New AppSession
                      Console.WriteLine("restored: " & App.Form.TextBoxMOSSServer.Text & " " & App.Form.CheckBoxAdvSubFolders.Checked)
                      Console.WriteLine("trial record: " & (SharedModule.GetConfigSetting("FormLayout") IsNot Nothing))
-                     Console.WriteLine("about box: " & AboutBoxesClosed.ToString.Equals("1"))
+                     Console.WriteLine("about box: " & (AboutBoxesClosed = 1))
                      Console.WriteLine("local drives: " & (App.Form.TreeViewAdvFiles.Nodes(0).Nodes(0).Nodes.Count > 0))
                      App.Form.TextBoxMOSSServer.Text = "http://saved.example"
                      App.Form.CheckBoxAdvSubFolders.Checked = True

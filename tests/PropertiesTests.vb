@@ -2,10 +2,6 @@ Imports System.IO
 Imports Microsoft.SharePoint
 
 Public Class PropertiesTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Shared Function Properties() As ValmeRa.PropertiesForm
         Return Application.OpenForms.OfType(Of ValmeRa.PropertiesForm).Last(Function(f) f.Visible)
     End Function

@@ -1,10 +1,6 @@
 Imports System.IO
 
 Public Class SchedulerTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     <Fact>
     Public Sub SchedulesAreAddedAndDeletedAndTheSchedulerRunsADueProfileUntilStopped()
         OnUi(Sub()

@@ -2,10 +2,6 @@ Imports System.IO
 Imports Microsoft.SharePoint
 
 Public Class SearchTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Shared Function Search() As ValmeRa.SearchForm
         Return Application.OpenForms.OfType(Of ValmeRa.SearchForm).Last(Function(f) f.Visible)
     End Function
@@ -49,7 +45,7 @@ Public Class SearchTests
                  App.SelectMoss(Library, "Sub")
                  Assert.Equal({"alpha2.doc"}, Find("Colour", "Red"))
                  App.SelectMoss()
-                 Assert.Equal({"alpha1.doc", "alpha2.doc", "alpha3.doc"}, Find("Colour", "Red"))
+                 Assert.Equal({"alpha1.doc", "alpha2.doc", "alpha3.doc"}, Find("Title", "alpha", "Colour", "Red"))
                  Search().Close()
                  App.Close()
              End Sub)

@@ -5,10 +5,6 @@ Imports System.Diagnostics
 ''' Start and Exit run in processes of their own, because Exit ends the process (End).
 ''' </summary>
 Public Class StartTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Function RunProgram(ByVal Registry As String, ByVal Scenario As String) As String
         Dim Info As New ProcessStartInfo("mono", """" & New Uri(GetType(StartTests).Assembly.CodeBase).LocalPath & """ " & Scenario)
         Info.UseShellExecute = False

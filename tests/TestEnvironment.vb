@@ -40,6 +40,10 @@ Public Module TestEnvironment
         Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
+    ''' <summary>
+    ''' Does nothing itself: calling it puts the settings above in place, for a test that touches
+    ''' the registry before it uses anything else of this module.
+    ''' </summary>
     Public Sub Prepare()
     End Sub
 
@@ -158,14 +162,6 @@ Public Module TestEnvironment
         File.WriteAllBytes(FilePath, Enumerable.Repeat(CByte(65), Size).ToArray)
         If Modified <> Nothing Then File.SetLastWriteTime(FilePath, Modified)
         Return FilePath
-    End Function
-
-    Public Function AllText(ByVal Parent As Control) As String
-        Dim Text As String = Parent.Text
-        For Each Child As Control In Parent.Controls
-            Text &= " " & AllText(Child)
-        Next
-        Return Text
     End Function
 
     ''' <summary>

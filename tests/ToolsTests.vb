@@ -4,10 +4,6 @@ Imports System.IO
 ''' Character mappings, profiles and recent items, logs, About and Help.
 ''' </summary>
 Public Class ToolsTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     <Fact>
     Public Sub AnEditedMappingIsStoredAndNamesAreMappedWithItOnCopy()
         OnUi(Sub()

@@ -5,10 +5,6 @@ Imports Microsoft.SharePoint
 ''' The SharePoint tree's menu and keys.
 ''' </summary>
 Public Class TreeMenuTests
-    Shared Sub New()
-        Prepare()
-    End Sub
-
     Private Shared Function Store() As XDocument
         Return XDocument.Load(AppSession.Site & ".xml")
     End Function
@@ -80,6 +76,7 @@ Public Class TreeMenuTests
                  App.Form.RefreshToolStripMenuItem.PerformClick()
                  Assert.Contains("Late", App.Form.TreeViewAdvMOSS.SelectedNode.Nodes.Cast(Of Syncfusion.Windows.Forms.Tools.TreeNodeAdv).Select(Function(n) n.Text))
 
+                 Dim Binned As Integer = Store().Root.Element("Web").Elements("RecycleBin").Elements.Count
                  App.Form.CheckBoxAdvRecycle.Checked = True
                  App.SelectMoss(Library, "Late")
                  App.Form.DeleteToolStripMenuItem.PerformClick()
@@ -87,7 +84,7 @@ Public Class TreeMenuTests
                  AnswerMessage("Delete Folder?", "Yes")
                  AppSession.Raise(App.Form.TreeViewAdvMOSS, "OnKeyUp", New KeyEventArgs(Keys.Delete))
                  Assert.False(Directory.Exists(Path.Combine(AppSession.Site, Library, "Sub")))
-                 Assert.Equal(2, Store().Root.Element("Web").Element("RecycleBin").Elements.Count)
+                 Assert.Equal(Binned + 2, Store().Root.Element("Web").Element("RecycleBin").Elements.Count)
                  App.SelectMoss()
                  AppSession.OpenMenu(App.Form.ContextMenuStripExMossTree)
                  App.Form.EmptyRecycleBinToolStripMenuItem.PerformClick()
