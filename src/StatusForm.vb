@@ -23,8 +23,11 @@ Friend Class StatusForm
         ButtonAdvCancel.Text = "Cancel"
         ButtonAdvMinimize.Text = "Pause"
         ShowAbout()
+        ' Under Mono, Visible = True inside Load leaves the window unmapped until Load returns;
+        ' hiding it first and showing it again maps it. DoEvents then lets the form paint before
+        ' Start runs inside Load.
+        Me.Visible = False
         Me.Visible = True
-        ' Lets the form paint before Start runs inside Load.
         System.Windows.Forms.Application.DoEvents()
         MossClass.Start()
     End Sub
