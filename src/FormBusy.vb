@@ -24,4 +24,20 @@ Public Class FormBusy
         Me.StartPosition = FormStartPosition.Manual
         Me.TopMost = True
     End Sub
+
+    Private FocusedControl As Control
+
+    ''' <summary>
+    ''' Under Mono, once this window has been shown and hidden, clicks no longer give a list or tree
+    ''' the keyboard focus (their KeyUp never comes) until something calls Focus(). So the control
+    ''' that had the focus when this window was shown gets it back when it is hidden.
+    ''' </summary>
+    Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
+        If Me.Visible Then
+            FocusedControl = Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Me AndAlso f.ContainsFocus).Select(Function(f) f.ActiveControl).FirstOrDefault
+        ElseIf FocusedControl IsNot Nothing Then
+            FocusedControl.Focus()
+        End If
+    End Sub
 End Class

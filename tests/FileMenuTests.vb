@@ -5,7 +5,7 @@ Imports Microsoft.SharePoint
 ''' The SharePoint file list's menu and keys.
 ''' </summary>
 Public Class FileMenuTests
-    Private Shared Function Zip(ByVal ParamArray Names As String()) As Byte()
+    Friend Shared Function Zip(ByVal ParamArray Names As String()) As Byte()
         Dim Buffer As New MemoryStream
         Using Writer As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(Buffer)
             For Each Name As String In Names
@@ -20,6 +20,19 @@ Public Class FileMenuTests
         For Each Item As ListViewItem In List.Items
             Item.Selected = Item.Text = Name
         Next
+    End Sub
+
+    <Fact>
+    Public Sub TheListKeepsTheKeyboardFocusAcrossTheBusyWindow()
+        OnUi(Sub()
+                 Dim App As New AppSession
+                 App.Form.ListViewMOSS.Focus()
+                 Assert.True(WaitFor(Function() App.Form.ListViewMOSS.Focused, 5))
+                 App.Form.ToggleBusy()
+                 App.Form.ToggleBusy()
+                 Assert.True(WaitFor(Function() App.Form.ListViewMOSS.Focused, 5))
+                 App.Close()
+             End Sub)
     End Sub
 
     <Fact>

@@ -80,6 +80,27 @@ Namespace Syncfusion.Windows.Forms.Tools
             End If
         End Sub
 
+        Private GettingFocus As Boolean
+
+        ''' <summary>
+        ''' WinForms' TreeView selects its top node when it gets the focus with none selected; under
+        ''' Mono the handlers of that selection then swallow the click that gave the focus. This
+        ''' tree selects no node on getting the focus, so that click selects the node clicked.
+        ''' </summary>
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            GettingFocus = True
+            Try
+                MyBase.OnGotFocus(e)
+            Finally
+                GettingFocus = False
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnBeforeSelect(ByVal e As TreeViewCancelEventArgs)
+            e.Cancel = GettingFocus
+            MyBase.OnBeforeSelect(e)
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
