@@ -220,9 +220,11 @@ Partial Friend Class DemoFileMigrateMainForm
                 ' SPListCollection.Add takes title, description and template. The title gets the
                 ' name after MapBadChars, and the description gets the name as typed.
                 CType(tn.Tag, SPWeb).Lists.Add(SharedModule.MapBadChars(newLibName), newLibName, SPListTemplateType.DocumentLibrary)
-                ' The web's children are rebuilt so the new library shows in the tree.
+                ' The web's children are rebuilt so the new library shows in the tree beside its
+                ' sub-webs.
                 tn.Nodes.Clear()
                 PopulateDocLibs(CType(tn.Tag, SPWeb), tn)
+                PopulateTree(CType(tn.Tag, SPWeb), tn)
             End If
         Catch ex As Exception
 
@@ -250,6 +252,7 @@ Partial Friend Class DemoFileMigrateMainForm
                 CType(tn.Tag, SPWeb).Lists.Add(SharedModule.MapBadChars(newLibName), newLibName, SPListTemplateType.PictureLibrary)
                 tn.Nodes.Clear()
                 PopulateDocLibs(CType(tn.Tag, SPWeb), tn)
+                PopulateTree(CType(tn.Tag, SPWeb), tn)
             End If
         Catch ex As Exception
 

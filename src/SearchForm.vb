@@ -864,12 +864,15 @@ Friend Class SearchForm
 
     ''' <summary>
     ''' Hands the action name and its arguments to StatusForm.MossClass under the keys "Method" and
-    ''' "MethodValues", with Move set, and then shows StatusForm.
+    ''' "MethodValues", with Move set and Abort and Pause cleared, and then shows StatusForm.
     ''' </summary>
     Public Sub RunMOSSAction(ByVal Method As String, ByVal MethodValues As Object(), ByVal Move As Boolean)
 
         Dim ClassSetting As TortaNixLiveFile.MossSyncSettingsClass.MOSSSyncSettings = Me.ClassSettings
         ClassSetting.Move = Move
+        ' The status window sets Abort when a run ends, and these settings serve every run.
+        ClassSetting.Abort = False
+        ClassSetting.Pause = False
         Dim ActionProperties As New Hashtable
         ActionProperties.Add("Method", Method)
         ActionProperties.Add("MethodValues", MethodValues)

@@ -63,14 +63,10 @@ Public Class SearchTests
                  Versioned.SaveBinary(New Byte() {9})
                  Versioned.CheckIn("")
                  Versioned.CheckOut()
-                 AppSession.AddContract("/" & Library & "/z.zip", "Colour", "Red")
-                 Dim Zip As SPFile = AppSession.SharePointItem("/" & Library & "/z.zip")
-                 Dim Buffer As New MemoryStream
-                 Using Writer As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(Buffer)
-                     Writer.PutNextEntry(New ICSharpCode.SharpZipLib.Zip.ZipEntry("inside.doc"))
-                     Writer.Write(New Byte() {65}, 0, 1)
-                 End Using
-                 Zip.SaveBinary(Buffer.ToArray)
+                 For Each Name As String In {"z", "y", "x"}
+                     AppSession.AddContract("/" & Library & "/" & Name & ".zip", "Colour", "Red")
+                     AppSession.SharePointItem("/" & Library & "/" & Name & ".zip").SaveBinary(FileMenuTests.Zip(Name & "-inside.doc"))
+                 Next
                  App.SelectLocal(App.Local)
                  App.Connect()
                  App.SelectMoss(Library)
@@ -116,7 +112,13 @@ Public Class SearchTests
                  Assert.True(AppSession.SharePointItem("/" & Library & "/b.doc").Exists)
                  Pick("z.zip")
                  Form.ExtractToolStripMenuItem.PerformClick()
-                 Assert.True(WaitFor(Function() AppSession.SharePointItem("/" & Library & "/inside.doc").Exists))
+                 Assert.True(WaitFor(Function() AppSession.SharePointItem("/" & Library & "/z-inside.doc").Exists))
+                 ' A later Extract in the same window, of two zips at once, extracts both.
+                 For Each Row As ListViewItem In Results.Items
+                     Row.Selected = Row.Text = "y.zip" Or Row.Text = "x.zip"
+                 Next
+                 Form.ExtractToolStripMenuItem.PerformClick()
+                 Assert.True(WaitFor(Function() AppSession.SharePointItem("/" & Library & "/y-inside.doc").Exists And AppSession.SharePointItem("/" & Library & "/x-inside.doc").Exists))
                  Pick("z.zip")
                  Form.DeleteToolStripMenuItem1.PerformClick()
                  Assert.False(AppSession.SharePointItem("/" & Library & "/z.zip").Exists)

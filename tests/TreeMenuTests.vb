@@ -6,6 +6,8 @@ Imports Microsoft.SharePoint
 ''' </summary>
 Public Class TreeMenuTests
     Private Shared Function Store() As XDocument
+        ' Opening the site writes its XML when no test has opened it yet.
+        Dim Opened As New SPSite("http://localhost")
         Return XDocument.Load(AppSession.Site & ".xml")
     End Function
 
@@ -22,10 +24,15 @@ Public Class TreeMenuTests
                  AppSession.OpenMenu(App.Form.ContextMenuStripExMossTree)
                  Assert.False(App.Form.FolderToolStripMenuItem.Enabled)
                  Assert.True(App.Form.NewFolderToolStripMenuItem.Enabled)
+                 Dim Children = Function() Web.Nodes.Cast(Of Syncfusion.Windows.Forms.Tools.TreeNodeAdv).Select(Function(n) n.Text).ToArray
                  AnswerInput("Docs" & Tag)
                  App.Form.DocumentLibraryToolStripMenuItem.PerformClick()
+                 Assert.Contains("Docs" & Tag, Children())
+                 Assert.Contains("sub" & Tag, Children())
                  AnswerInput("Pics" & Tag)
                  App.Form.PhotoLibraryToolStripMenuItem.PerformClick()
+                 Assert.Contains("Pics" & Tag, Children())
+                 Assert.Contains("sub" & Tag, Children())
                  Dim Root As SPWeb = New SPSite("http://localhost").RootWeb
                  Assert.IsType(Of SPPictureLibrary)(Root.Lists.Cast(Of SPList).Single(Function(l) l.Title = "Pics" & Tag))
 
