@@ -314,6 +314,11 @@ Partial Friend Class DemoFileMigrateMainForm
         ' Settings must be saved before End, because End stops the process at once and nothing
         ' after it runs.
         SharedModule.SaveSettings(Me)
+        ' A message box is left owned by this form and never disposed: dispose it now, or its
+        ' finalizer lays out this form after End has released its fonts.
+        For Each OwnedForm As System.Windows.Forms.Form In Me.OwnedForms
+            OwnedForm.Dispose()
+        Next
         End
     End Sub
 
