@@ -97,7 +97,7 @@ Public Class Cryptography
     If asciiEnc Then
       inBytes = New ASCIIEncoding().GetBytes(myStr)
     Else
-      inBytes = New UnicodeEncoding().GetBytes(myStr)
+      inBytes = New UTF8Encoding().GetBytes(myStr)
     End If
     Return enCryptBytes(inBytes)
   End Function
@@ -114,20 +114,25 @@ Public Class Cryptography
     Dim MD5 As MD5CryptoServiceProvider = New MD5CryptoServiceProvider
     Dim fi As New IO.FileInfo(md5File)
     Dim s As IO.FileStream = fi.OpenRead
-    ReDim MD5Array(1024)
-    ' read up to the length of the file in 1K byte blocks
-    While s.Position <> s.Length
-      Dim n As Integer = s.Read(MD5Array, 0, 1024)
-      crypt = New CryptoStream(MD5Stream, MD5, CryptoStreamMode.Write)
-      ' write the part of the file that has been read to the crypto stream
-      crypt.Write(MD5Array, 0, n)
-    End While
-    ' flush the buffer thru the crypto stream
-    crypt.FlushFinalBlock()
-    s.Close()
+    Try
+      ReDim MD5Array(1024)
+      ' read up to the length of the file in 1K byte blocks
+      While s.Position <> s.Length
+        Dim n As Integer = s.Read(MD5Array, 0, 1024)
+        crypt = New CryptoStream(MD5Stream, MD5, CryptoStreamMode.Write)
+        ' write the part of the file that has been read to the crypto stream
+        crypt.Write(MD5Array, 0, n)
+      End While
+      ' an empty file is hashed through a stream that got no data
+      If crypt Is Nothing Then crypt = New CryptoStream(MD5Stream, MD5, CryptoStreamMode.Write)
+      ' flush the buffer thru the crypto stream
+      crypt.FlushFinalBlock()
+    Finally
+      s.Close()
+    End Try
     Dim b As String = ""
     For i As Integer = LBound(MD5.Hash) To UBound(MD5.Hash)
-      b = b & Hex(MD5.Hash(i))
+      b = b & MD5.Hash(i).ToString("X2")
     Next
     Return b
   End Function

@@ -164,7 +164,7 @@ Partial Friend Class DemoFileMigrateMainForm
                             StartCopy(MyFiles(0), CType(TreeViewAdvMOSS.SelectedNode.Tag, SPDocumentLibrary).RootFolder, TextBoxMOSSServer.Text, MyFileList, IIf(e.Effect = DragDropEffects.Move, True, False))
                         End If
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                     End Try
                 End If
             ElseIf e.Data.GetDataPresent(GetType(System.Collections.ArrayList)) Then
@@ -200,7 +200,7 @@ Partial Friend Class DemoFileMigrateMainForm
 
                     End If
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                 End Try
             ElseIf e.Data.GetDataPresent(GetType(Syncfusion.Windows.Forms.Tools.TreeNodeAdv)) Then
                 'dragging treenode around within screen
@@ -251,6 +251,7 @@ Partial Friend Class DemoFileMigrateMainForm
                                 PopulateTree(DestWeb, DestNode)
                                 TreeViewAdvMOSS.SelectedNode = DestNode
                             Catch ex As Exception
+                                MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                             End Try
 
                         End If
@@ -265,13 +266,14 @@ Partial Friend Class DemoFileMigrateMainForm
                         Try
                             ' The source node is removed only if the move returns without an
                             ' exception. On failure the tree is left as it was.
-                            PerformMOSSCopyOrMove(SourceNode.Tag, DestNode.Tag, IIf(e.Effect = DragDropEffects.Move, True, False))
+                            PerformMOSSCopyOrMove(SourceNode.Tag, DestFolder, IIf(e.Effect = DragDropEffects.Move, True, False))
                             If e.Effect = DragDropEffects.Move Then
                                 SourceNode.Remove()
                             End If
                             DestNode.Nodes.Clear()
                             TreeViewAdvMOSS.SelectedNode = DestNode
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                         End Try
 
                     End If
@@ -329,6 +331,7 @@ Partial Friend Class DemoFileMigrateMainForm
                             DestNode.Nodes.Clear()
                             TreeViewAdvMOSS.SelectedNode = DestNode
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                         End Try
                     ElseIf TypeOf DestNode.Tag Is SPFolder Then
                         Try
@@ -341,6 +344,7 @@ Partial Friend Class DemoFileMigrateMainForm
                             DestNode.Nodes.Clear()
                             TreeViewAdvMOSS.SelectedNode = DestNode
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                         End Try
                     End If
                 End If
@@ -348,6 +352,7 @@ Partial Friend Class DemoFileMigrateMainForm
             'check if the listview was updated here
             LoadMOSSNodeIntoFolderListView()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 

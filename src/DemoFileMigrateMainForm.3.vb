@@ -161,6 +161,8 @@ Partial Friend Class DemoFileMigrateMainForm
                                 Else
                                     e.Effect = DragDropEffects.Copy
                                 End If
+                            Else
+                                e.Effect = DragDropEffects.None
                             End If
                         Else
                             validNode = False

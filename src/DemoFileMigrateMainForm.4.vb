@@ -352,7 +352,7 @@ Partial Class DemoFileMigrateMainForm
         End If
 
         ' Load Selected Items
-        If Not (TreeViewAdvFiles.SelectedNode Is Nothing) Then
+        If Not (TreeViewAdvFiles.SelectedNode Is Nothing) AndAlso Not (TreeViewAdvMOSS.SelectedNode Is Nothing) Then
             If Not (TreeViewAdvMOSS.SelectedNode.Tag Is Nothing) And Not (TreeViewAdvFiles.SelectedNode.Tag Is Nothing) Then
                 If RadioButtonAdvFile2Moss.Checked Then
                     ' The local path is used only if it exists as a directory. Otherwise
@@ -376,8 +376,8 @@ Partial Class DemoFileMigrateMainForm
         End If
 
 
-        ' FileTypes is kept between calls and only ever appended to.
-        If FileTypes Is Nothing Then FileTypes = New ArrayList
+        ' FileTypes is made new on each call, so it holds only the types listed now.
+        FileTypes = New ArrayList
 
         If (CheckBoxAdvOnlyCopyTypes.Checked) Then
             ' Entries are split on ";", trimmed and lower-cased, and empty or repeated ones are
@@ -495,7 +495,7 @@ Partial Class DemoFileMigrateMainForm
             StatusForm.ShowDialog()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub

@@ -43,11 +43,10 @@ Partial Friend Class DemoFileMigrateMainForm
 
                 Dim frelease As Boolean = False
 
-                ' Any exception from the copy is swallowed by the empty Catch below, so the user
-                ' sees no error.
+                ' An exception from the copy is shown in a message box.
                 StartCopy(LabelSourceFolder.Text, DestFolder, TextBoxMOSSServer.Text, Nothing, False)
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
             End Try
 
         End If
@@ -115,13 +114,13 @@ Partial Friend Class DemoFileMigrateMainForm
                     Try
                         doclib.Recycle()
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 Else
                     Try
                         doclib.Delete()
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 End If
                 Try
@@ -141,13 +140,13 @@ Partial Friend Class DemoFileMigrateMainForm
                             Try
                                 sf.Recycle()
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         Else
                             Try
                                 sf.Delete()
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         End If
                         SelectedNode.Remove()
@@ -159,18 +158,18 @@ Partial Friend Class DemoFileMigrateMainForm
                                 Try
                                     SelectedNode.Tag.Recycle()
                                 Catch ex As Exception
-
+                                    Throw
                                 End Try
                             Else
                                 Try
                                     SelectedNode.Tag.Delete()
                                 Catch ex As Exception
-
+                                    Throw
                                 End Try
                             End If
                             SelectedNode.Remove()
                         Catch ex As Exception
-
+                            Throw
                         End Try
                     End If
 
@@ -179,7 +178,7 @@ Partial Friend Class DemoFileMigrateMainForm
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
         ToggleBusy()
     End Sub
@@ -352,9 +351,13 @@ Partial Friend Class DemoFileMigrateMainForm
             TreeViewAdvFiles.Nodes.Add(filen)
             TreeViewAdvFiles.SelectedNode = filen
 
-            ' When no web holds the URL, mossfold is Nothing and the Name access below throws to
-            ' the caller.
+            ' When no web holds the URL, mossfold is Nothing: the user is told, and the SharePoint
+            ' side is left as it was.
             Dim mossfold As SPFolder = GetSpFolderFromURL(MossClassSettings.DestMOSSFolderUrl)
+            If mossfold Is Nothing Then
+                MsgBox("SharePoint folder not found: " & MossClassSettings.DestMOSSFolderUrl, MsgBoxStyle.Critical, "Error")
+                Exit Sub
+            End If
             For Each tn As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In TreeViewAdvMOSS.Nodes
                 If tn.Text = CType(mossfold, SPFolder).Name Then
                     tn.Remove()
@@ -387,6 +390,10 @@ Partial Friend Class DemoFileMigrateMainForm
             TreeViewAdvFiles.SelectedNode = filen
 
             Dim mossfold As SPFolder = GetSpFolderFromURL(MossClassSettings.SourceMOSSFolderUrl)
+            If mossfold Is Nothing Then
+                MsgBox("SharePoint folder not found: " & MossClassSettings.SourceMOSSFolderUrl, MsgBoxStyle.Critical, "Error")
+                Exit Sub
+            End If
             For Each tn As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In TreeViewAdvMOSS.Nodes
                 If tn.Text = CType(mossfold, SPFolder).Name Then
                     tn.Remove()
@@ -476,6 +483,8 @@ Partial Friend Class DemoFileMigrateMainForm
 
     Private Sub BarItemSaveProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemSaveProfile.Click
         Dim filename As String = InputBox("Enter Profile Name", "Save Profile", "New Profile")
+        ' Cancel returns an empty name, and no profile is saved.
+        If filename = "" Then Exit Sub
         Dim profileFile As String = ""
         Dim mossfileconfig As TortaNixLiveFile.MossSyncSettingsClass.MOSSSyncSettings = SetupMOSSConfig()
 
@@ -486,10 +495,10 @@ Partial Friend Class DemoFileMigrateMainForm
             Try
                 Dim TempConfigFile As TortaNixLiveFile.MossSyncSettingsClass.MOSSSyncSettings = SharedModule.DeSerializeObject(System.IO.File.ReadAllBytes(profileFile))
                 If TempConfigFile.ProfileName = filename Then
-                    ' Answering Yes deletes the old file. The new settings are always written
-                    ' below to a fresh GUID-named file.
+                    ' Answering Yes deletes the old file and the new settings are written below to
+                    ' a fresh GUID-named file. Answering No saves nothing.
                     If MsgBox("Profile exists - overwrite?", MsgBoxStyle.YesNo, "Overwrite profile?") = MsgBoxResult.No Then
-                        Exit For
+                        Exit Sub
                     Else
                         File.Delete(profileFile)
                         Exit For

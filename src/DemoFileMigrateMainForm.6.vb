@@ -65,7 +65,7 @@ Partial Friend Class DemoFileMigrateMainForm
                     End If
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                 End Try
 
             End If
@@ -82,13 +82,14 @@ Partial Friend Class DemoFileMigrateMainForm
                 End If
             Next
             Dim destinationFolder As SPFolder = Nothing
-            If TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPFolder Then
+            If TreeViewAdvMOSS.SelectedNode Is Nothing Then
+            ElseIf TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPFolder Then
                 destinationFolder = TreeViewAdvMOSS.SelectedNode.Tag
             ElseIf TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPDocumentLibrary Then
                 destinationFolder = CType(TreeViewAdvMOSS.SelectedNode.Tag, SPDocumentLibrary).RootFolder
             End If
 
-            ' If the selected node is a site, nothing is copied for a list-item drop.
+            ' If no node or a site is selected, nothing is copied for a list-item drop.
             If destinationFolder IsNot Nothing Then
                 RunMOSSAction("CopyLocalFilesToSPF", New Object() {AList.ToArray, destinationFolder}, IIf(e.Effect = DragDropEffects.Move, True, False))
             End If
@@ -108,7 +109,7 @@ Partial Friend Class DemoFileMigrateMainForm
     Private Sub ListViewMOSS_DragOver(ByVal sender As Object, _
       ByVal e As DragEventArgs) Handles ListViewMOSS.DragOver, ToolStripLabelMOSSPath.DragOver
 
-        If e.Data.GetDataPresent(DataFormats.FileDrop) AndAlso (TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPFolder Or TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPDocumentLibrary) Then
+        If e.Data.GetDataPresent(DataFormats.FileDrop) AndAlso TreeViewAdvMOSS.SelectedNode IsNot Nothing AndAlso (TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPFolder Or TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPDocumentLibrary Or TypeOf TreeViewAdvMOSS.SelectedNode.Tag Is SPWeb) Then
             ' KeyState 9 is the left mouse button (1) plus Ctrl (8). Any other mix, such as 13
             ' with Shift added, gives Copy, so only a plain Ctrl-drag moves.
             If e.KeyState <> 9 Then 'ctrl button
@@ -198,9 +199,13 @@ Partial Friend Class DemoFileMigrateMainForm
                                 If CheckBoxAdvModified.Checked Then
                                     fInfo.LastWriteTime = datafile.TimeLastModified
                                 End If
+                                ' A move removes the SharePoint file once it is written here.
+                                If e.Effect = DragDropEffects.Move Then
+                                    If CheckBoxAdvRecycle.Checked Then datafile.Recycle() Else datafile.Delete()
+                                End If
 
                             Catch ex As Exception
-
+                                MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                             End Try
 
                         End If
@@ -336,6 +341,7 @@ Partial Friend Class DemoFileMigrateMainForm
                         CType(treeItem.Tag, SPWeb).Delete()
                         treeItem.Remove()
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                     End Try
                     ToggleBusy()
                 End If
@@ -366,7 +372,7 @@ Partial Friend Class DemoFileMigrateMainForm
                             treeItem.Remove()
                         End If
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                     End Try
                     ToggleBusy()
 
@@ -553,9 +559,9 @@ Partial Friend Class DemoFileMigrateMainForm
 
                         Try
                             Dim dbfile As String = Path.Combine(localPath, datafile.Name)
-                            ' AllowedEffect holds the set of effects the drag source offered, not
-                            ' the copy or move chosen with Ctrl, which is in e.Effect.
-                            If e.AllowedEffect = DragDropEffects.Move AndAlso System.IO.File.Exists(dbfile) Then
+                            ' A move (Ctrl, in e.Effect) recycles or deletes a local file of the same
+                            ' name first.
+                            If e.Effect = DragDropEffects.Move AndAlso System.IO.File.Exists(dbfile) Then
                                 If CheckBoxAdvRecycle.Checked Then
                                     FileIO.FileSystem.DeleteFile(dbfile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                                 End If
@@ -580,9 +586,12 @@ Partial Friend Class DemoFileMigrateMainForm
                             If CheckBoxAdvModified.Checked Then
                                 fInfo.LastWriteTime = datafile.TimeLastModified
                             End If
+                            If e.Effect = DragDropEffects.Move Then
+                                If CheckBoxAdvRecycle.Checked Then datafile.Recycle() Else datafile.Delete()
+                            End If
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
                         End Try
 
                     End If

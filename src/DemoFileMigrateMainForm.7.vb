@@ -123,6 +123,7 @@ Partial Class DemoFileMigrateMainForm
 
         End Try
         ToggleBusy()
+        LoadMOSSNodeIntoFolderListView()
     End Sub
 
     Private Sub RenameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameToolStripMenuItem.Click
@@ -574,7 +575,7 @@ Partial Class DemoFileMigrateMainForm
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
         ToggleBusy()
 
@@ -611,6 +612,9 @@ Partial Class DemoFileMigrateMainForm
                 Else
                     Directory.Move(e.Node.Tag, itm)
                     e.Node.Tag = itm
+                    ' The sub-folder nodes hold the old paths: they are read again on the next
+                    ' selection.
+                    e.Node.Nodes.Clear()
                     e.Node.Expand()
                 End If
             End If

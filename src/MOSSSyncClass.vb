@@ -157,7 +157,7 @@ Public Class MOSSSyncClass
                         SourceFolder = New DirectoryInfo(s)
                         Dim NewList As SPDocumentLibrary = Nothing
                         For Each oList As SPDocumentLibrary In oWeb.GetListsOfType(SPBaseType.DocumentLibrary)
-                            If oList.Title = SourceFolder.Name Then
+                            If oList.Title = MapBadChars(SourceFolder.Name) Then
                                 NewList = oList
                                 Exit For
                             Else
@@ -227,9 +227,9 @@ Public Class MOSSSyncClass
                 Dim CurWeb As SPWeb = MOSSSite.AllWebs(DestWebID)
                 Dim LibraryID As Guid = Guid.Empty
                 For Each li As SPList In CurWeb.Lists
-                    ' The title match ignores case and has no Exit For, so if several lists match,
-                    ' the last one wins.
-                    If li.Title.ToLower = di.Name.ToLower Then
+                    ' The title is matched with the mapped name it was created with. The match
+                    ' ignores case and has no Exit For, so if several lists match, the last one wins.
+                    If li.Title.ToLower = MapBadChars(di.Name).ToLower Then
                         LibraryID = li.ID
                     End If
                 Next
@@ -417,9 +417,9 @@ Public Class MOSSSyncClass
 
                     End Select
 
-                    ' TypeOf ... Is returns False for Nothing, so this also checks that both
-                    ' folders were resolved.
-                    If TypeOf SourceMOSSFolder Is SPFolder And TypeOf DestMOSSFolder Is SPFolder Then
+                    ' TypeOf ... Is returns False for Nothing, and Exists is False for a URL no web
+                    ' holds, so this checks that both folders were found.
+                    If TypeOf SourceMOSSFolder Is SPFolder AndAlso SourceMOSSFolder.Exists AndAlso TypeOf DestMOSSFolder Is SPFolder AndAlso DestMOSSFolder.Exists Then
                         RaiseEvent Status_Update(Me, "Scanning for items")
                         Dim qu = New SPQuery
                         qu.Query = "<OrderBy><FieldRef Name='Title'/></OrderBy>"
@@ -572,6 +572,7 @@ Public Class MOSSSyncClass
                 End If
             End If
         Catch ex As Exception
+            RaiseEvent Status_Update(Me, ex.Message)
         End Try
     End Sub
 
@@ -655,9 +656,11 @@ Public Class MOSSSyncClass
         ' from the new connection.
         Dim DestWeb As SPWeb = MOSSSite(True).AllWebs(DestDir.ParentWeb.ID)
         Dim DestDirListItems As SPFolder
+        ' Each zip starts from the folder given, not from the previous zip's top-level folder.
+        Dim DestDirId As Guid = DestDir.UniqueId
         Try
             For Each tSpZipFile As SPFile In SpZipFile
-                DestDirListItems = DestWeb.GetFolder(DestDir.UniqueId)
+                DestDirListItems = DestWeb.GetFolder(DestDirId)
 
                 ' The top-level folder is named after the zip file without its extension, for
                 ' example "docs.zip" gives "docs".
@@ -1054,9 +1057,9 @@ Public Class MOSSSyncClass
                         TestFile.Item.Update()
                     End If
                     If ClassSetting.InlcudeOriginalPath Then
-                        ' OrigFieldCreated is set only when this code adds the column. This lets
-                        ' later files in the same run skip the ContainsField lookup.
-                        If Not ClassSetting.OrigFieldCreated Then
+                        ' OrigFieldCreated is set once this code adds the column. The lookup runs
+                        ' again for later files, as one run can copy into several libraries.
+                        If Not ClassSetting.OrigFieldCreated OrElse Not TestFile.Item.Fields.ContainsField("Original Path") Then
                             If Not TestFile.Item.Fields.ContainsField("Original Path") Then
                                 TestFile.Item.Fields.Add("Original Path", SPFieldType.Text, False)
                                 TestFile.Item.SystemUpdate(False)
@@ -1150,7 +1153,8 @@ Public Class MOSSSyncClass
     ''' </summary>
     Sub CopyFoldersAcrossSites(ByVal SourceFolder As SPFolder, ByVal DestFolder As SPFolder, ByVal Move As Boolean)
         RaiseEvent Status_Update(Me, "Scan for folders: " & SourceFolder.ServerRelativeUrl)
-        Dim SourceWeb As SPWeb = SourceFolder.ParentWeb
+        ' A web of its own, as each level disposes it at the end.
+        Dim SourceWeb As SPWeb = MOSSSite.AllWebs(SourceFolder.ParentWeb.ID)
         Dim FolderList As New ArrayList
         For Each KeyVal As SPFolder In SourceFolder.SubFolders
             FolderList.Add(KeyVal.UniqueId)

@@ -3,7 +3,8 @@ Class PropertiesForm
     Inherits Syncfusion.Windows.Forms.Office2007Form
 
     ''' <summary>
-    ''' Set on each LoadProperties and disposed at the start of the next one.
+    ''' Set on each LoadProperties and dropped at the start of the next one. They belong to the
+    ''' caller's objects, so they are not disposed here.
     ''' </summary>
     Dim Site As SPSite
     Dim ActiveWeb As SPWeb
@@ -50,13 +51,11 @@ Class PropertiesForm
         ' Tag starts as the passed object. The single-file branch replaces it and the other
         ' branches keep it, and Apply dispatches on its type.
         Me.Tag = MOSSObj
-        ' The web and site from the previous load are disposed before new ones are taken.
+        ' The web and site from the previous load are dropped before new ones are taken.
         If Not ActiveWeb Is Nothing Then
-            ActiveWeb.Dispose()
             ActiveWeb = Nothing
         End If
         If Not Site Is Nothing Then
-            Site.Dispose()
             Site = Nothing
         End If
         Dim File As SPFile = Nothing
@@ -89,7 +88,7 @@ Class PropertiesForm
             Me.AutoLabelSelectedObjects.Tag = ActiveWeb.Lists(CType(MOSSObj, SPFile).ParentFolder.ContainingDocumentLibrary).ContentTypes
             File = CType(MOSSObj, SPFile)
             ' The file is reopened through ActiveWeb, so later reads and writes go through the web
-            ' this form disposes on the next load.
+            ' of the file passed in.
             Me.Tag = ActiveWeb.GetFile(File.UniqueId)
         ElseIf TypeOf MOSSObj Is SPFile() Then 'many files selected
             Me.CheckBoxAdvRecursive.Enabled = False
@@ -109,6 +108,7 @@ Class PropertiesForm
             Me.AutoLabelSelectedObjects.Text = ""
             Me.AutoLabelSelectedObjects.Tag = Nothing
             Me.AutoLabelDetails.Text = ""
+            Exit Sub
         End If
         Me.ComboBoxAdvContentType.Items.Clear()
         ' Content types are split by form template. "ListForm" ones count as folder types and
@@ -245,7 +245,7 @@ Class PropertiesForm
         AddHandler TempButton.Click, AddressOf ButtonApply_Click
 
         ' Rows start below the Apply button and the lock-all box. Each row is placed the label's
-        ' height plus 20 below the previous one.
+        ' height plus 20 below the previous one, or below its editor when that is taller.
         Dim LabelPosition As Integer = 45
         Dim TempCheckAll As New Syncfusion.Windows.Forms.Tools.CheckBoxAdv
         AddHandler TempCheckAll.CheckStateChanged, AddressOf Locked_CheckBox_CheckStateChanged
@@ -341,9 +341,9 @@ Class PropertiesForm
                                     CType(Textbox, System.Windows.Forms.CheckedListBox).BorderStyle = Windows.Forms.BorderStyle.FixedSingle
                                     For Each Field1 As String In ContentTypeFields.Item(Field.Title).Item("Choices")
                                         If Not FieldValue Is Nothing Then
-                                            ' A choice is ticked when its text occurs anywhere in
-                                            ' the stored value's string form.
-                                            CType(Textbox, System.Windows.Forms.CheckedListBox).Items.Add(Field1, IIf(FieldValue.ToString.IndexOf(Field1) >= 0, True, False))
+                                            ' A choice is ticked when it is one of the ";#"
+                                            ' separated values of the stored value's string form.
+                                            CType(Textbox, System.Windows.Forms.CheckedListBox).Items.Add(Field1, IIf((";#" & FieldValue.ToString & ";#").IndexOf(";#" & Field1 & ";#") >= 0, True, False))
                                         Else
                                             CType(Textbox, System.Windows.Forms.CheckedListBox).Items.Add(Field1, False)
                                         End If
@@ -372,6 +372,8 @@ Class PropertiesForm
                             'Set some visual placement attributes.
                             Textbox.left = 170
                             Textbox.Top = Al.Top - 3
+                            ' A taller editor (a note or a list) pushes the next row down below it.
+                            LabelPosition = Math.Max(LabelPosition, Textbox.Top + Textbox.Height + 5)
                             Cb.Top = Textbox.Top
                             ' The SPField in Tag links this checkbox to its editor in ActiveProps
                             ' by InternalName.
@@ -514,25 +516,29 @@ Class PropertiesForm
             Next
             Dim TmpCount As Integer = 0
             If TypeOf Me.Tag Is SPFile() Then 'more than one file
-                Me.ProgressBarAdv1.Maximum = Me.Tag.Length - 1
+                Me.ProgressBarAdv1.Maximum = Me.Tag.Length
                 For Each TmpF As SPFile In Me.Tag
                     ' Each file is reopened by web ID and UniqueId through Site, so writes go
                     ' through the form's own SPSite rather than the objects passed in.
-                    Dim TempFile As SPListItem = Site.AllWebs(TmpF.ParentFolder.ParentWeb.ID).GetFile(TmpF.UniqueId).Item
+                    Dim TempWeb As SPWeb = Site.AllWebs(TmpF.ParentFolder.ParentWeb.ID)
+                    Dim TempFile As SPListItem = TempWeb.GetFile(TmpF.UniqueId).Item
                     ' Each file gets its own copy of the table, so every update starts from the
                     ' same values.
                     UpdateMetaData(TempFile, NewPropsHash.Clone)
+                    TempWeb.Dispose()
                     TmpCount += 1
                     Try
                         Me.ProgressBarAdv1.Value = TmpCount
-                    Catch ex As exception 'to ignore: progressbaradv seems to have value a little higher than maximum at some point
+                    Catch ex As exception
                     End Try
                 Next
             ElseIf TypeOf Me.Tag Is SPFile Then 'one file selected
                 Me.ProgressBarAdv1.Minimum = 0
                 Me.ProgressBarAdv1.Maximum = 1
-                Dim TempFile As SPListItem = Site.AllWebs(CType(Me.Tag, SPFile).ParentFolder.ParentWeb.ID).GetFile(CType(Me.Tag, SPFile).UniqueId).Item
+                Dim TempWeb As SPWeb = Site.AllWebs(CType(Me.Tag, SPFile).ParentFolder.ParentWeb.ID)
+                Dim TempFile As SPListItem = TempWeb.GetFile(CType(Me.Tag, SPFile).UniqueId).Item
                 UpdateMetaData(TempFile, NewPropsHash)
+                TempWeb.Dispose()
                 Me.ProgressBarAdv1.Value = 1
             ElseIf TypeOf Me.Tag Is SPFolder Then
                 Me.ProgressBarAdv1.Minimum = 0
@@ -557,6 +563,7 @@ Class PropertiesForm
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
         sender.Enabled = True
         ' Raised after every Apply that passed the trial check, whether or not the updates failed.
@@ -607,7 +614,8 @@ Class PropertiesForm
     ''' descends only when Recursive is set.
     ''' </summary>
     Public Sub UpdateFilesInFolder(ByVal SourceFolder As SPFolder, ByVal Properties As Hashtable, ByVal Recursive As Boolean)
-        Dim CurrentWeb As SPWeb = SourceFolder.ParentWeb
+        ' Each level opens a web of its own, as it disposes it at the end.
+        Dim CurrentWeb As SPWeb = Site.AllWebs(SourceFolder.ParentWeb.ID)
         'Find folders in current folder and update metadata
         Dim TmpArrayList As New ArrayList
         ' Ids are gathered first and each item is fetched fresh by id, so no write happens while
@@ -639,7 +647,7 @@ Class PropertiesForm
     ''' Works like UpdateFilesInFolder, but files are left untouched.
     ''' </summary>
     Public Sub UpdateFolders(ByVal SourceFolder As SPFolder, ByVal Properties As Hashtable, ByVal Recursive As Boolean)
-        Dim CurrentWeb As SPWeb = SourceFolder.ParentWeb
+        Dim CurrentWeb As SPWeb = Site.AllWebs(SourceFolder.ParentWeb.ID)
         'Find folders in current folder and update metadata
         Dim TmpArrayList As New ArrayList
         For Each Folder As SPFolder In SourceFolder.SubFolders

@@ -7,8 +7,9 @@ Class SchedulerForm
     ''' Profile file paths shared between the Run thread, which adds them, and the DoActions thread,
     ''' which runs them in order.
     ''' </summary>
-    Dim ConfigsToProcess As New ArrayList
+    Dim ConfigsToProcess As ArrayList = ArrayList.Synchronized(New ArrayList)
     Dim StopNow As Boolean = False
+    Dim ActionsThread As System.Threading.Thread
     Public Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -177,8 +178,8 @@ Class SchedulerForm
         Dim T As New System.Threading.Thread(AddressOf Run)
         T.Start()
 
-        Dim T2 As New System.Threading.Thread(AddressOf DoActions)
-        T2.Start()
+        ActionsThread = New System.Threading.Thread(AddressOf DoActions)
+        ActionsThread.Start()
     End Sub
     Sub Start()
         DoProcess()
@@ -215,12 +216,13 @@ Class SchedulerForm
     End Sub
     Sub [Stop]()
         Try
-            ' Run clears StopNow when it leaves its loop; the wait below ends on that, or after
-            ' about 15 seconds.
+            ' Run clears StopNow once it and DoActions have left their loops; the wait below ends
+            ' on that, or after about 15 seconds.
             StopNow = True
             Dim sw As New Stopwatch
             sw.Start()
-            MOSSSyncClass.ClassSetting.Abort = True
+            ' No setting is there before the first profile runs.
+            If MOSSSyncClass IsNot Nothing AndAlso MOSSSyncClass.ClassSetting IsNot Nothing Then MOSSSyncClass.ClassSetting.Abort = True
             Do
                 System.Threading.Thread.Sleep(1000)
                 GC.Collect()
@@ -246,7 +248,8 @@ Class SchedulerForm
             End If
             Try
                 Dim S As Hashtable = GetScheduleHash()
-                For Each f As String In S.Keys
+                ' The keys are copied, as an entry due now is changed or removed inside the loop.
+                For Each f As String In New ArrayList(S.Keys)
                     If StopNow Then
                         Exit Do
                     End If
@@ -348,9 +351,14 @@ Class SchedulerForm
 
             End Try
             ' The 45 second pause is under a minute, so every minute gets at least one pass for
-            ' the weekday and Mon-Fri entries, which match on hour and minute only.
-            System.Threading.Thread.Sleep(45000)
+            ' the weekday and Mon-Fri entries, which match on hour and minute only. It ends at
+            ' once on Stop.
+            For Second As Integer = 1 To 45
+                If StopNow Then Exit For
+                System.Threading.Thread.Sleep(1000)
+            Next
         Loop
+        ActionsThread.Join()
         MOSSSyncClass = Nothing
         StopNow = False
     End Sub

@@ -60,15 +60,13 @@ Friend Class SearchForm
         ActiveLibs = Nothing
         Me.Tag = MOSSObj
 
-        ' Release the web and site of the previous scope before new ones are taken from the
-        ' selected object.
+        ' Drop the web and site of the previous scope before new ones are taken from the
+        ' selected object. They belong to the caller's objects, so they are not disposed here.
         If Not ActiveWeb Is Nothing Then
-            ActiveWeb.Dispose()
             ActiveWeb = Nothing
         End If
 
         If Not Site Is Nothing Then
-            Site.Dispose()
             Site = Nothing
         End If
 
@@ -121,6 +119,7 @@ Friend Class SearchForm
             AutoLabelSelectedObjects.Text = ""
             AutoLabelSelectedObjects.Tag = Nothing
             AutoLabelDetails.Text = ""
+            Exit Sub
         End If
 
         ComboBoxAdvContentType.Items.Clear()
@@ -149,8 +148,8 @@ Friend Class SearchForm
         AutoLabelSelectedObjects.Tag = ContentTypeList
 
         ' Setting the index fires SelectedIndexChanged, which builds the field inputs for the
-        ' first content type.
-        If ComboBoxAdvContentType.SelectedIndex < 0 Then
+        ' first content type. A web without libraries has none.
+        If ComboBoxAdvContentType.SelectedIndex < 0 AndAlso ComboBoxAdvContentType.Items.Count > 0 Then
             ComboBoxAdvContentType.SelectedIndex = 0
         End If
 
@@ -161,7 +160,7 @@ Friend Class SearchForm
 
     Public Function GetContentTypeFieldsForDocLib(ByVal Obj As Object) As Hashtable
         Dim HTContentTypeDetails As New Hashtable
-        For Each CT As SPDocumentLibrary In CType(Obj, SPDocumentLibrary).ContentTypes
+        For Each CT As SPDocumentLibrary In {CType(Obj, SPDocumentLibrary)}
             For Each SPCT As SPContentType In CT.ContentTypes
                 If SPCT.Hidden = False Then
                     HTContentTypeDetails.Add(SPCT.Name, BuildContentTypeFieldsHash(SPCT))
@@ -597,8 +596,8 @@ Friend Class SearchForm
             ListViewSearchResults.Items.Clear()
 
             ' Recursive scope returns the files in every subfolder below Query.Folder, not only
-            ' its direct children.
-            Query.ViewAttributes = "Scope=""Recursive"""
+            ' its direct children. It follows the Sub Folders box.
+            Query.ViewAttributes = IIf(CheckBoxAdvRecursive.Checked, "Scope=""Recursive""", "")
 
             ' Columns are added once and must stay in the order the sub-items are added below.
             If ListViewSearchResults.Columns.Count = 0 Then
@@ -709,6 +708,7 @@ Friend Class SearchForm
             DeleteToolStripMenuItem1.Enabled = True
 
             ' The extension is lower-cased, so ".ZIP" also counts as a zip file.
+            ExtractToolStripMenuItem.Enabled = False
             If System.IO.Path.GetExtension(item.Name).ToLower = ".zip" Then
                 ExtractToolStripMenuItem.Enabled = True
             End If

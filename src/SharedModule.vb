@@ -53,7 +53,7 @@ Module SharedModule
     Public Sub WriteToLogEntry(ByVal Message As String, ByVal Warning As WarningLevel, ByVal AdditionalInfo As String)
 
         Try
-            If CurLogFile <> "" Then
+            If CurLogFile <> "" AndAlso TS IsNot Nothing Then
                 Dim fi As FileInfo
 
                 fi = New FileInfo(CurLogFile)
@@ -140,7 +140,7 @@ Module SharedModule
                         Case TypeOf ctrl Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv
                             SetConfigSetting(ctrl.Name, DirectCast(ctrl, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked)
                         Case TypeOf ctrl Is System.Windows.Forms.TextBox
-                            SetConfigSetting(ctrl.Name, DirectCast(ctrl, Syncfusion.Windows.Forms.Tools.TextBoxExt).Text)
+                            SetConfigSetting(ctrl.Name, DirectCast(ctrl, System.Windows.Forms.TextBox).Text)
                         Case TypeOf ctrl Is System.Windows.Forms.ComboBox
                             SetConfigSetting(ctrl.Name, DirectCast(ctrl, System.Windows.Forms.ComboBox).SelectedItem)
                         Case TypeOf ctrl Is Syncfusion.Windows.Forms.Tools.DateTimePickerAdv
@@ -174,7 +174,7 @@ Module SharedModule
         Dim SecondsSince1970 As Integer = BitConverter.ToInt32(b, i + LinkerTimestampOffset)
         Dim dt As New DateTime(1970, 1, 1, 0, 0, 0)
         dt = dt.AddSeconds(SecondsSince1970)
-        dt = dt.AddHours(TimeZone.CurrentTimeZone.GetUtcOffset(dt).Hours)
+        dt = dt.Add(TimeZone.CurrentTimeZone.GetUtcOffset(dt))
         Return dt
     End Function
 
@@ -288,11 +288,14 @@ Module SharedModule
 
     Public Sub SaveScheduleHash(ByVal H As Hashtable)
         Try
+            ' The old file stays when the table can't be written.
+            Dim Bytes As Byte() = SharedModule.SerializeObject(H)
+            If Bytes Is Nothing Then Exit Sub
             If IO.File.Exists(ScheduleFile) Then
                 IO.File.Delete(ScheduleFile)
             End If
 
-            IO.File.WriteAllBytes(ScheduleFile, SharedModule.SerializeObject(H))
+            IO.File.WriteAllBytes(ScheduleFile, Bytes)
         Catch ex As Exception
         End Try
     End Sub

@@ -121,15 +121,23 @@ Friend Class AppSession
     End Sub
 
     ''' <summary>
+    ''' Drags the SharePoint tree's node Source over the middle of Target, coming from a place that
+    ''' took a copy, and returns the event as the tree left it.
+    ''' </summary>
+    Public Function DragOverNode(ByVal Source As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, ByVal Target As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, Optional ByVal Move As Boolean = False) As DragEventArgs
+        Target.EnsureVisible()
+        Dim At As Point = Form.TreeViewAdvMOSS.PointToScreen(New Point(Target.Bounds.Left + 5, Target.Bounds.Top + Target.Bounds.Height \ 2))
+        Dim Over As New DragEventArgs(New DataObject(Source), If(Move, 9, 1), At.X, At.Y, DragDropEffects.All, DragDropEffects.Copy)
+        Raise(Form.TreeViewAdvMOSS, "OnDragOver", Over)
+        Return Over
+    End Function
+
+    ''' <summary>
     ''' Drags the SharePoint tree's node Source over the middle of Target and drops it there.
     ''' </summary>
     Public Sub DropNode(ByVal Source As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, ByVal Target As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, Optional ByVal Move As Boolean = False)
-        Dim Tree As Control = Form.TreeViewAdvMOSS
-        Target.EnsureVisible()
-        Dim At As Point = Tree.PointToScreen(New Point(Target.Bounds.Left + 5, Target.Bounds.Top + Target.Bounds.Height \ 2))
-        Dim Data As New DataObject(Source)
-        Raise(Tree, "OnDragOver", New DragEventArgs(Data, If(Move, 9, 1), At.X, At.Y, DragDropEffects.All, DragDropEffects.None))
-        Raise(Tree, "OnDragDrop", New DragEventArgs(Data, If(Move, 9, 1), At.X, At.Y, DragDropEffects.All, If(Move, DragDropEffects.Move, DragDropEffects.Copy)))
+        Dim Over As DragEventArgs = DragOverNode(Source, Target, Move)
+        Raise(Form.TreeViewAdvMOSS, "OnDragDrop", New DragEventArgs(Over.Data, Over.KeyState, Over.X, Over.Y, DragDropEffects.All, If(Move, DragDropEffects.Move, DragDropEffects.Copy)))
     End Sub
 
     ''' <summary>
@@ -163,7 +171,7 @@ Friend Class AppSession
         Dim List As XElement = Doc.Descendants("List").First(Function(l) CStr(l.Attribute("Title")) = Title)
         List.Add(XElement.Parse("<Field Name='Colour' DisplayName='Colour' Type='Choice'><Choice>Red</Choice><Choice>Blue</Choice></Field>"),
                  XElement.Parse("<Field Name='Reviewed' DisplayName='Reviewed' Type='Boolean'/>"),
-                 XElement.Parse("<Field Name='Tags' DisplayName='Tags' Type='MultiChoice'><Choice>Legal</Choice><Choice>Sales</Choice></Field>"),
+                 XElement.Parse("<Field Name='Tags' DisplayName='Tags' Type='MultiChoice'><Choice>Legal</Choice><Choice>Sales</Choice><Choice>Sales Leads</Choice></Field>"),
                  XElement.Parse("<Field Name='Owner' DisplayName='Owner' Type='User'/>"),
                  XElement.Parse("<Field Name='Customer' DisplayName='Customer' Type='Lookup' List='" & Customers & "' ShowField='Title'/>"),
                  XElement.Parse("<ContentType Name='Contract' DisplayFormTemplateName='DocumentLibraryForm'>" & String.Concat({"FileLeafRef", "Title", "Colour", "Reviewed", "Tags", "Owner", "Customer"}.Select(Function(f) "<FieldRef Name='" & f & "'/>")) & "</ContentType>"))

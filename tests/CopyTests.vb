@@ -32,6 +32,15 @@ Public Class CopyTests
                  Assert.Contains("File type not matched", StatusLog)
                  Assert.Contains("Completed - Files Processed: 4", StatusLog)
                  Assert.Equal(100, StatusProgress)
+
+                 ' A type taken off the list is not copied on the next run.
+                 Dim Second As String = AppSession.NewLibrary("Types")
+                 App.Connect()
+                 App.SelectMoss(Second)
+                 App.Form.TextBoxExtExtentions.Text = ".txt"
+                 App.StartCopy()
+                 Assert.True(AppSession.SharePointItem("/" & Second & "/Reports/c.txt").Exists)
+                 Assert.False(AppSession.SharePointItem("/" & Second & "/Reports/a.doc").Exists)
                  App.Close()
              End Sub)
     End Sub

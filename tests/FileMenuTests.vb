@@ -73,6 +73,17 @@ Public Class FileMenuTests
                  App.Form.ExtractToolStripMenuItem.PerformClick()
                  Assert.True(AppSession.SharePointItem("/" & Library & "/in/one.doc").Exists, "one")
                  Assert.True(AppSession.SharePointItem("/" & Library & "/two.doc").Exists)
+                 ' Several zips with a top-level folder each: every folder lands in the library.
+                 Folder.Files.Add("/" & Library & "/x.zip", Zip("x.doc"))
+                 Folder.Files.Add("/" & Library & "/y.zip", Zip("y.doc"))
+                 App.SelectMoss(Library)
+                 For Each Item As ListViewItem In Files.Items
+                     Item.Selected = Item.Text = "x.zip" Or Item.Text = "y.zip"
+                 Next
+                 App.Form.CheckBoxAdvCreateTopFolder.Checked = True
+                 App.Form.ExtractToolStripMenuItem.PerformClick()
+                 Assert.True(AppSession.SharePointItem("/" & Library & "/x/x.doc").Exists, "x")
+                 Assert.True(AppSession.SharePointItem("/" & Library & "/y/y.doc").Exists, "y")
 
                  App.SelectMoss(Library)
                  SelectOnly(Files, "two.doc")

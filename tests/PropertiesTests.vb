@@ -50,6 +50,14 @@ Public Class PropertiesTests
                  Assert.Equal("New title", Item("Title"))
                  Assert.Contains("Legal", CStr(Item("Tags")))
                  Assert.Contains("Sales", CStr(Item("Tags")))
+
+                 ' A choice that is only part of the stored one is not ticked.
+                 AppSession.AddContract("/" & Library & "/b.doc", "Tags", ";#Sales Leads;#")
+                 App.SelectMoss(Library)
+                 For Each Row As ListViewItem In App.Form.ListViewMOSS.Items
+                     Row.Selected = Row.Text = "b.doc"
+                 Next
+                 Assert.Equal({"Sales Leads"}, CType(Form.Panel1.Controls("Tags"), CheckedListBox).CheckedItems.Cast(Of String))
                  Form.Close()
                  App.Close()
              End Sub)

@@ -15,6 +15,9 @@ Public Class SchedulerTests
                  App.SelectMoss(Library)
                  AnswerInput("Scheduled " & Library)
                  App.ClickMenu("File", "Save As Profile")
+                 ' A stop before any profile ran leaves the scheduler ready to start again.
+                 App.ClickMenu("Scheduler Settings", "Start Scheduler Service")
+                 App.ClickMenu("Scheduler Settings", "Stop Scheduler Service")
 
                  Dim Listed As String() = Nothing
                  Answer(Function(f) TypeOf f Is ValmeRa.SchedulerForm,
@@ -28,14 +31,17 @@ Public Class SchedulerTests
                             Scheduler.ButtonAdvDelete.PerformClick()
                             Scheduler.DateTimePickerAdvOnce.Value = Now.AddMinutes(-1)
                             Scheduler.ButtonAdvAddSchedule.PerformClick()
+                            Scheduler.ButtonAdvAddSchedule.PerformClick()
                             Listed = Scheduler.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(3).Text).ToArray
                             f.Close()
                         End Sub)
                  App.ClickMenu("Scheduler Settings", "Scheduler")
-                 Assert.Equal({"Scheduled " & Library & " True"}, Listed)
+                 Assert.Equal({"Scheduled " & Library & " True", "Scheduled " & Library & " True"}, Listed)
 
                  App.ClickMenu("Scheduler Settings", "Start Scheduler Service")
                  Assert.True(WaitFor(Function() Directory.GetFiles(Target).Length > 0))
+                 ' Both due entries were taken in one pass.
+                 Assert.Empty(SharedModule.GetScheduleHash())
                  App.ClickMenu("Scheduler Settings", "Stop Scheduler Service")
                  Dim Stopped As Integer = Directory.GetFiles(Target).Length
                  Threading.Thread.Sleep(2000)

@@ -41,12 +41,19 @@ Public Class SearchTests
                  App.SelectMoss(Library)
                  App.ClickMenu("File", "Search")
                  Assert.Equal({"alpha1.doc", "alpha2.doc", "alpha3.doc"}, Find("Colour", "Red"))
+                 Search().CheckBoxAdvRecursive.Checked = False
+                 Assert.Equal({"alpha1.doc", "alpha3.doc"}, Find("Colour", "Red"))
+                 Search().CheckBoxAdvRecursive.Checked = True
                  Assert.Equal({"alpha1.doc", "alpha2.doc"}, Find("FileLeafRef", "alpha", "Title", "alpha", "Colour", "Red", "Reviewed", "True"))
                  App.SelectMoss(Library, "Sub")
                  Assert.Equal({"alpha2.doc"}, Find("Colour", "Red"))
+                 ' An open properties window, which takes no web, leaves the search following.
+                 App.Form.PropertiesToolStripMenuItem.PerformClick()
                  App.SelectMoss()
+                 Assert.StartsWith("Web:", Search().AutoLabelSelectedObjects.Text)
                  Assert.Equal({"alpha1.doc", "alpha2.doc", "alpha3.doc"}, Find("Title", "alpha", "Colour", "Red"))
                  Search().Close()
+                 Application.OpenForms.OfType(Of ValmeRa.PropertiesForm).Last(Function(f) f.Visible).Close()
                  App.Close()
              End Sub)
     End Sub

@@ -14,6 +14,7 @@ Public Module TestEnvironment
     Private Answers As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private AnswerTimer As System.Windows.Forms.Timer
     Public AboutBoxesClosed As Integer
+    Public MessagesAnswered As Integer
     ''' <summary>
     ''' The log and progress of the last status window, read as it closed.
     ''' </summary>
@@ -98,10 +99,15 @@ Public Module TestEnvironment
     End Sub
 
     ''' <summary>
-    ''' Answers the next message box whose text contains Text by clicking Button.
+    ''' Answers the next message box whose text contains Text by clicking Button, and counts it in
+    ''' MessagesAnswered.
     ''' </summary>
     Public Sub AnswerMessage(ByVal Text As String, ByVal Button As String)
-        Answer(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).Contains(Text), Sub(f) Click(f, Button))
+        Answer(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).Contains(Text),
+               Sub(f)
+                   MessagesAnswered += 1
+                   Click(f, Button)
+               End Sub)
     End Sub
 
     ''' <summary>

@@ -52,6 +52,12 @@ Public Class ToolsTests
                  App.ClickMenu("File", "Save As Profile")
                  App.Form.CheckBoxAdvSubFolders.Checked = False
                  App.Form.TreeViewAdvMOSS.SelectedNode = Nothing
+                 ' Saving again under the same name, with no SharePoint node selected, and
+                 ' answering No keeps the one profile.
+                 AnswerInput("Nightly")
+                 AnswerMessage("Profile exists - overwrite?", "No")
+                 App.ClickMenu("File", "Save As Profile")
+                 Assert.Single(Directory.GetFiles(SharedModule.ProfileDir))
                  Dim Listed As String = Nothing
                  Answer(Function(f) TypeOf f Is ValmeRa.ProfilesForm,
                         Sub(f)
@@ -82,6 +88,17 @@ Public Class ToolsTests
                  App.Form.CheckBoxAdvSubFolders.Checked = False
                  App.ClickMenu("File", "Recent", App.Local & " to /" & Library)
                  Assert.True(App.Form.CheckBoxAdvSubFolders.Checked)
+
+                 ' A run whose library is gone says so.
+                 Dim Store As XDocument = XDocument.Load(AppSession.Site & ".xml")
+                 Store.Descendants("List").First(Function(l) CStr(l.Attribute("Title")) = Library).Remove()
+                 Store.Save(AppSession.Site & ".xml")
+                 Directory.Delete(Path.Combine(AppSession.Site, Library), True)
+                 App.Connect()
+                 Dim Answered As Integer = MessagesAnswered
+                 AnswerMessage("SharePoint folder not found: /" & Library, "OK")
+                 App.ClickMenu("File", "Recent", App.Local & " to /" & Library)
+                 Assert.Equal(Answered + 1, MessagesAnswered)
                  App.Close()
              End Sub)
     End Sub

@@ -68,7 +68,10 @@ Public Class IconAPIClass
         Public Shared Function GetShellIcon(ByVal iconIdx As Integer) As Icon
             Dim iconHnd As IntPtr = ExtractIcon(IntPtr.Zero, _
                                "shell32.dll", iconIdx)
-            Return System.Drawing.Icon.FromHandle(iconHnd)
+            ' The clone owns its own copy, so the native handle is destroyed here.
+            Dim copy As Icon = DirectCast(System.Drawing.Icon.FromHandle(iconHnd).Clone, Icon)
+            DestroyIcon(iconHnd)
+            Return copy
         End Function
 
         ''' <summary>
@@ -90,7 +93,9 @@ Public Class IconAPIClass
                     iconFlags += SHGFI.LargeIcon
             End Select
             SHGetFileInfo(Path, 256, fi, Sz, iconFlags)
-            Return Icon.FromHandle(fi.hIcon)
+            Dim copy As Icon = DirectCast(Icon.FromHandle(fi.hIcon).Clone, Icon)
+            DestroyIcon(fi.hIcon)
+            Return copy
         End Function
 #End Region
         ''' <summary>

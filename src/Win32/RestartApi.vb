@@ -1,14 +1,14 @@
 Namespace Win32
 Public Class RestartApi
 
-    Private Declare Function OpenProcessToken Lib "advapi32" (ByVal ProcessHandle As IntPtr, ByVal DesiredAccess As Integer, ByRef TokenHandle As Integer) As Integer
+    Private Declare Function OpenProcessToken Lib "advapi32" (ByVal ProcessHandle As IntPtr, ByVal DesiredAccess As Integer, ByRef TokenHandle As IntPtr) As Integer
 
     Private Declare Function LookupPrivilegeValue Lib "advapi32" Alias _
         "LookupPrivilegeValueA" (ByVal lpSystemName As String, ByVal _
         lpName As String, ByRef lpLuid As LUID) As Integer
 
     Private Declare Function AdjustTokenPrivileges Lib "advapi32" (ByVal _
-        TokenHandle As Integer, ByVal DisableAllPrivileges As Boolean, _
+        TokenHandle As IntPtr, ByVal DisableAllPrivileges As Boolean, _
         ByRef NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Integer, _
         ByRef PreviousState As TOKEN_PRIVILEGES, ByRef ReturnLength As _
         Integer) As Integer
@@ -43,7 +43,7 @@ Public Class RestartApi
         Const TOKEN_QUERY = &H8
         Const SE_PRIVILEGE_ENABLED = &H2
         Dim hdlProcessHandle As IntPtr
-        Dim hdlTokenHandle As Integer
+        Dim hdlTokenHandle As IntPtr
         Dim tmpLuid As LUID
         Dim tkp As TOKEN_PRIVILEGES
         Dim tkpNewButIgnored As TOKEN_PRIVILEGES

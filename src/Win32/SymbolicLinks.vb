@@ -6,8 +6,8 @@ Public Class SymbolicLinks
     ''' <summary>
     ''' dwFlags 1 makes a directory link. 0 makes a file link.
     ''' </summary>
-    <DllImport("kernel32.dll", EntryPoint:="CreateSymbolicLink")> _
-    Public Shared Function CreateSymbolicLink(ByVal lpSymlinkFileName As String, ByVal lpTargetFileName As String, ByVal dwFlags As Integer) As Boolean
+    <DllImport("kernel32.dll", EntryPoint:="CreateSymbolicLink", CharSet:=CharSet.Unicode)> _
+    Public Shared Function CreateSymbolicLink(ByVal lpSymlinkFileName As String, ByVal lpTargetFileName As String, ByVal dwFlags As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     End Function
 
 End Class
