@@ -111,17 +111,9 @@ Partial Friend Class DemoFileMigrateMainForm
             If TypeOf SelectedNode.Tag Is SPDocumentLibrary Or TypeOf SelectedNode.Tag Is SPPictureLibrary Then
                 Dim doclib As SPDocumentLibrary = SelectedNode.Tag
                 If CheckBoxAdvRecycle.Checked Then
-                    Try
-                        doclib.Recycle()
-                    Catch ex As Exception
-                        Throw
-                    End Try
+                    doclib.Recycle()
                 Else
-                    Try
-                        doclib.Delete()
-                    Catch ex As Exception
-                        Throw
-                    End Try
+                    doclib.Delete()
                 End If
                 Try
                     doclib.Update()
@@ -137,40 +129,20 @@ Partial Friend Class DemoFileMigrateMainForm
                     Dim sf As SPFolder = MOSSSite(False).RootWeb.GetFolder(CType(SelectedNode.Tag, SPFolder).ServerRelativeUrl)
                     If sf.Exists Then
                         If CheckBoxAdvRecycle.Checked Then
-                            Try
-                                sf.Recycle()
-                            Catch ex As Exception
-                                Throw
-                            End Try
+                            sf.Recycle()
                         Else
-                            Try
-                                sf.Delete()
-                            Catch ex As Exception
-                                Throw
-                            End Try
+                            sf.Delete()
                         End If
                         SelectedNode.Remove()
                     Else
                         ' Tag is typed Object, so the Recycle and Delete calls below are
                         ' late-bound and resolved at run time.
-                        Try
-                            If CheckBoxAdvRecycle.Checked Then
-                                Try
-                                    SelectedNode.Tag.Recycle()
-                                Catch ex As Exception
-                                    Throw
-                                End Try
-                            Else
-                                Try
-                                    SelectedNode.Tag.Delete()
-                                Catch ex As Exception
-                                    Throw
-                                End Try
-                            End If
-                            SelectedNode.Remove()
-                        Catch ex As Exception
-                            Throw
-                        End Try
+                        If CheckBoxAdvRecycle.Checked Then
+                            SelectedNode.Tag.Recycle()
+                        Else
+                            SelectedNode.Tag.Delete()
+                        End If
+                        SelectedNode.Remove()
                     End If
 
                 End If

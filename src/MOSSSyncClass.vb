@@ -1057,15 +1057,12 @@ Public Class MOSSSyncClass
                         TestFile.Item.Update()
                     End If
                     If ClassSetting.InlcudeOriginalPath Then
-                        ' OrigFieldCreated is set once this code adds the column. The lookup runs
-                        ' again for later files, as one run can copy into several libraries.
-                        If Not ClassSetting.OrigFieldCreated OrElse Not TestFile.Item.Fields.ContainsField("Original Path") Then
-                            If Not TestFile.Item.Fields.ContainsField("Original Path") Then
-                                TestFile.Item.Fields.Add("Original Path", SPFieldType.Text, False)
-                                TestFile.Item.SystemUpdate(False)
-                                ClassSetting.OrigFieldCreated = True
-                            End If
-
+                        ' The column is looked up for every file, as one run can copy into several
+                        ' libraries. OrigFieldCreated records that this code added it.
+                        If Not TestFile.Item.Fields.ContainsField("Original Path") Then
+                            TestFile.Item.Fields.Add("Original Path", SPFieldType.Text, False)
+                            TestFile.Item.SystemUpdate(False)
+                            ClassSetting.OrigFieldCreated = True
                         End If
                         TestFile.Item("Original Path") = FilePath
                         TestFile.Item.SystemUpdate(False)

@@ -52,12 +52,8 @@ Class PropertiesForm
         ' branches keep it, and Apply dispatches on its type.
         Me.Tag = MOSSObj
         ' The web and site from the previous load are dropped before new ones are taken.
-        If Not ActiveWeb Is Nothing Then
-            ActiveWeb = Nothing
-        End If
-        If Not Site Is Nothing Then
-            Site = Nothing
-        End If
+        ActiveWeb = Nothing
+        Site = Nothing
         Dim File As SPFile = Nothing
         Dim [Lib] As SPDocumentLibrary = Nothing
         Dim Folder As SPFolder = Nothing

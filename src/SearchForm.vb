@@ -62,13 +62,8 @@ Friend Class SearchForm
 
         ' Drop the web and site of the previous scope before new ones are taken from the
         ' selected object. They belong to the caller's objects, so they are not disposed here.
-        If Not ActiveWeb Is Nothing Then
-            ActiveWeb = Nothing
-        End If
-
-        If Not Site Is Nothing Then
-            Site = Nothing
-        End If
+        ActiveWeb = Nothing
+        Site = Nothing
 
         ComboBoxAdvContentType.Items.Clear()
 
