@@ -1,4 +1,0 @@
-Partial Class DemoFileMigrateMainForm
-    Inherits Syncfusion.Windows.Forms.Office2007Form
-
-End Class
