@@ -27,7 +27,7 @@ Partial Friend Class DemoFileMigrateMainForm
 
         ' An empty label means no source folder or no SharePoint destination has been chosen yet,
         ' so the click is ignored without a message.
-        If CType(LabelSourceFolder.Text, String) = "" Or CType(LabelDestMossPath.Text, String) = "" Then
+        If LabelSourceFolder.Text = "" Or LabelDestMossPath.Text = "" Then
             Exit Sub
         Else
 
@@ -97,7 +97,7 @@ Partial Friend Class DemoFileMigrateMainForm
         Try
             Dim SelectedNode As TreeNodeAdv
             Dim library As SPDocumentLibrary = Nothing
-            SelectedNode = CType(TreeViewAdvMOSS.SelectedNode, TreeNodeAdv)
+            SelectedNode = TreeViewAdvMOSS.SelectedNode
             If SelectedNode Is Nothing Then
                 Exit Try
             End If
@@ -319,7 +319,7 @@ Partial Friend Class DemoFileMigrateMainForm
             Next
             Dim filen As New TreeNodeAdv(New DirectoryInfo(MossClassSettings.SourceFolder).Name)
             filen.Tag = MossClassSettings.SourceFolder
-            filen.LeftImageIndices = New Integer() {CInt(2)}
+            filen.LeftImageIndices = New Integer() {2}
             TreeViewAdvFiles.Nodes.Add(filen)
             TreeViewAdvFiles.SelectedNode = filen
 
@@ -331,15 +331,15 @@ Partial Friend Class DemoFileMigrateMainForm
                 Exit Sub
             End If
             For Each tn As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In TreeViewAdvMOSS.Nodes
-                If tn.Text = CType(mossfold, SPFolder).Name Then
+                If tn.Text = mossfold.Name Then
                     tn.Remove()
                     Exit For
                 End If
             Next
 
-            Dim tnew As New TreeNodeAdv(CType(mossfold, SPFolder).Name)
+            Dim tnew As New TreeNodeAdv(mossfold.Name)
             tnew.Tag = mossfold
-            tnew.LeftImageIndices = New Integer() {CInt(18)}
+            tnew.LeftImageIndices = New Integer() {18}
             TreeViewAdvMOSS.Nodes.Add(tnew)
             TreeViewAdvMOSS.SelectedNode = tnew
         End If
@@ -356,7 +356,7 @@ Partial Friend Class DemoFileMigrateMainForm
                 End If
             Next
             Dim filen As New TreeNodeAdv(New DirectoryInfo(MossClassSettings.DestFolder).Name)
-            filen.LeftImageIndices = New Integer() {CInt(2)}
+            filen.LeftImageIndices = New Integer() {2}
             filen.Tag = MossClassSettings.DestFolder
             TreeViewAdvFiles.Nodes.Add(filen)
             TreeViewAdvFiles.SelectedNode = filen
@@ -367,22 +367,21 @@ Partial Friend Class DemoFileMigrateMainForm
                 Exit Sub
             End If
             For Each tn As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In TreeViewAdvMOSS.Nodes
-                If tn.Text = CType(mossfold, SPFolder).Name Then
+                If tn.Text = mossfold.Name Then
                     tn.Remove()
                     Exit For
                 End If
             Next
 
-            Dim tnew As New TreeNodeAdv(CType(mossfold, SPFolder).Name)
+            Dim tnew As New TreeNodeAdv(mossfold.Name)
             tnew.Tag = mossfold
-            tnew.LeftImageIndices = New Integer() {CInt(18)}
+            tnew.LeftImageIndices = New Integer() {18}
             TreeViewAdvMOSS.Nodes.Add(tnew)
             TreeViewAdvMOSS.SelectedNode = tnew
         End If
     End Sub
 
     Private Sub BarItemProfiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarItemProfiles.Click
-        Dim msgbxout As MsgBoxResult
         Dim MossClassSettings As TortaNixLiveFile.MossSyncSettingsClass.MOSSSyncSettings
 
         Try

@@ -153,12 +153,12 @@ Partial Class DemoFileMigrateMainForm
                     ToolStripLabelMOSSPath.Text = LabelDestMossPath.Text
                 End If
                 If TypeOf Selection.Tag Is SPFolder Then
-                    LabelDestMossPath.Text = CType(Selection.Tag, System.Object).ServerRelativeUrl
+                    LabelDestMossPath.Text = Selection.Tag.ServerRelativeUrl
                     ToolStripLabelMOSSPath.Text = LabelDestMossPath.Text
                     ' Leaves sel on the library that contains this folder, so the versioning check
                     ' below reads that library's setting. The calls are late-bound through Object.
-                    For Each sel In CType(Selection.Tag, System.Object).ParentWeb.GetListsOfType(SPBaseType.DocumentLibrary)
-                        If sel.ID = CType(CType(Selection.Tag, System.Object).ContainingDocumentLibrary, Guid) Then
+                    For Each sel In Selection.Tag.ParentWeb.GetListsOfType(SPBaseType.DocumentLibrary)
+                        If sel.ID = CType(Selection.Tag.ContainingDocumentLibrary, Guid) Then
                             Exit For
                         End If
                     Next

@@ -454,7 +454,7 @@ Partial Friend Class DemoFileMigrateMainForm
                 Return
             End If
 
-            Dim selectedNode As TreeNodeAdv = CType(DirectCast(sender, TreeViewAdv).SelectedNode, TreeNodeAdv)
+            Dim selectedNode As TreeNodeAdv = DirectCast(sender, TreeViewAdv).SelectedNode
             LabelSourceFolder.Text = CType(selectedNode.Tag, String)
 
 
