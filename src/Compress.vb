@@ -7,7 +7,7 @@ Public Class Compress
 
   End Sub
 
-  Public Function b(ByVal data() As Byte) As Byte()
+  Public Function Compress(ByVal data() As Byte) As Byte()
     Dim output As New MemoryStream
     Dim zipStream As New GZipStream(output, CompressionMode.Compress, True)
     zipStream.Write(data, 0, data.Length)

@@ -239,10 +239,10 @@ Partial Class DemoFileMigrateMainForm
     ''' approved, and this folder's files come last. Any error is caught per item, so one failure
     ''' does not stop the rest.
     ''' </summary>
-    Sub AppoveFolder(ByVal CurFolder As SPFolder)
+    Sub ApproveFolder(ByVal CurFolder As SPFolder)
         Dim itm1 As SPFolder
         For Each itm1 In CurFolder.SubFolders
-            AppoveFolder(itm1)
+            ApproveFolder(itm1)
             Try
                 Dim mS As SPModerationInformation = itm1.Item.ModerationInformation
                 If mS.Status = SPModerationStatusType.Pending Then
@@ -287,7 +287,7 @@ Partial Class DemoFileMigrateMainForm
 
     End Sub
     ''' <summary>
-    ''' Depth-first like AppoveFolder, but it checks in only files that have a checkout status.
+    ''' Depth-first like ApproveFolder, but it checks in only files that have a checkout status.
     ''' Folder items are not touched.
     ''' </summary>
     Sub CheckinFolder(ByVal CurFolder As SPFolder)
@@ -312,7 +312,7 @@ Partial Class DemoFileMigrateMainForm
         ToggleBusy()
         Try
             Dim doclib As SPDocumentLibrary = sender.Tag
-            AppoveFolder(doclib.RootFolder)
+            ApproveFolder(doclib.RootFolder)
         Catch ex As Exception
 
         End Try

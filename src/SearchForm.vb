@@ -378,38 +378,38 @@ Friend Class SearchForm
         For Each item As Control In Panel1.Controls
             If TypeOf item Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv AndAlso (CType(item, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked And item.Tag IsNot Nothing) Then
 
-                Dim contol2 As Control = ActiveProps(CType(item.Tag, SPField).InternalName)
+                Dim FieldControl As Control = ActiveProps(CType(item.Tag, SPField).InternalName)
                 Try
-                    If TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.TextBoxExt Then
-                        If contol2.Text <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, contol2.Text)
+                    If TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.TextBoxExt Then
+                        If FieldControl.Text <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, FieldControl.Text)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked.ToString)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked.ToString)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.DateTimePickerAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.DateTimePickerAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.NumericTextBox Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.NumericTextBox Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.CurrencyEdit Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.CurrencyEdit Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text)
                         End If
-                    ElseIf TypeOf contol2 Is CheckedListBox Then
+                    ElseIf TypeOf FieldControl Is CheckedListBox Then
                         Dim checked As New ArrayList
-                        For Each i As String In CType(contol2, CheckedListBox).CheckedItems
+                        For Each i As String In CType(FieldControl, CheckedListBox).CheckedItems
                             checked.Add(i)
                         Next
                         ' Checked lists are always included, changed or not.
-                        NewValues.Add(contol2.Name, checked)
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.ComboBoxAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem <> contol2.Tag Then
-                            NewValues.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem)
+                        NewValues.Add(FieldControl.Name, checked)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.ComboBoxAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem <> FieldControl.Tag Then
+                            NewValues.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem)
                         End If
                     End If
                 Catch ex As Exception
@@ -451,37 +451,37 @@ Friend Class SearchForm
             ' branches below match. Only the input controls are read.
             For Each item As Control In Panel1.Controls
 
-                Dim contol2 As Control = ActiveProps(item.Name)
+                Dim FieldControl As Control = ActiveProps(item.Name)
                 Try
-                    If TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.TextBoxExt Then
-                        If contol2.Text <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, contol2.Text)
+                    If TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.TextBoxExt Then
+                        If FieldControl.Text <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, FieldControl.Text)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked.ToString)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.CheckBoxAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.CheckBoxAdv).Checked.ToString)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.DateTimePickerAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.DateTimePickerAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.DateTimePickerAdv).Value)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.NumericTextBox Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.NumericTextBox Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.NumericTextBox).Text)
                         End If
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.CurrencyEdit Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.CurrencyEdit Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.CurrencyEdit).Text)
                         End If
-                    ElseIf TypeOf contol2 Is CheckedListBox Then
+                    ElseIf TypeOf FieldControl Is CheckedListBox Then
                         Dim checked As New ArrayList
-                        For Each i As String In CType(contol2, CheckedListBox).CheckedItems
+                        For Each i As String In CType(FieldControl, CheckedListBox).CheckedItems
                             checked.Add(i)
                         Next
-                        HTSearch.Add(contol2.Name, checked)
-                    ElseIf TypeOf contol2 Is Syncfusion.Windows.Forms.Tools.ComboBoxAdv Then
-                        If CType(contol2, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem <> contol2.Tag Then
-                            HTSearch.Add(contol2.Name, CType(contol2, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem)
+                        HTSearch.Add(FieldControl.Name, checked)
+                    ElseIf TypeOf FieldControl Is Syncfusion.Windows.Forms.Tools.ComboBoxAdv Then
+                        If CType(FieldControl, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem <> FieldControl.Tag Then
+                            HTSearch.Add(FieldControl.Name, CType(FieldControl, Syncfusion.Windows.Forms.Tools.ComboBoxAdv).SelectedItem)
                         End If
                     End If
 
